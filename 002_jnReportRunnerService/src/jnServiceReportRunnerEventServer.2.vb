@@ -32,21 +32,21 @@ Partial Public Class jnServiceReportRunnerEventServer
 
             '    A.	When the service starts each time.  Rerun all config values - incase there were changes to the 
             '        config in between starts, we need to use the new config value.
-            strInputDirectoryToWatch = GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Batch_Watch_Folder, "Read the registry for the implied value which represents the directory to watch for files to input into batches.")
+            strInputDirectoryToWatch = GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Batch_Watch_Folder, "Read the registry for the implied value which represents the directory to watch for files to input into batches.")
             ' The hours setting is scaled by the base constant, so a value of 2 gives twice
             ' DEFAULT_INTERVAL_SERVICE_BASE_TIMER_MILLISECONDS_HRS milliseconds. CDbl throws on an
             ' empty or non-numeric value, and then the catch only logs it, so the service stays
             ' running with the timer off.
-            mvTimer.Interval = DEFAULT_INTERVAL_SERVICE_BASE_TIMER_MILLISECONDS_HRS * CDbl(GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Service_Hours_Between, "Read the registry for the hours portion of the timer "))
+            mvTimer.Interval = DEFAULT_INTERVAL_SERVICE_BASE_TIMER_MILLISECONDS_HRS * CDbl(GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Service_Hours_Between, "Read the registry for the hours portion of the timer "))
             ' CInt throws on an empty or non-numeric value, with the same result as a bad hours
             ' setting. Values with a fraction are rounded.
-            intMaxBatchProcesses = CInt(GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Max_Batch_Processes))
+            intMaxBatchProcesses = CInt(GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Max_Batch_Processes))
             'GETTING THE REPORT RUNNER EXECUTABLE AT START IS OK BECAUSE WE DO NOT COMPILE ON THE MACHINE THAT WILL RUN THE SERVER. SO THE EXECUTABLE WONT CHANGE PER OUR OPERATIONAL MODEL UNLESS THE SERVER IS RESTARTED.
-            strExecutablePathAndFileName = IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\" & GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_File_Path, "Read the registry for the implied value which represents the path and file location of the executable program.")
+            strExecutablePathAndFileName = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_File_Path, "Read the registry for the implied value which represents the path and file location of the executable program."))
             ' The minute intervals are read fresh on every start, so edits made between starts
             ' take effect without reinstalling.
-            intIntervalMinutesMail = CInt(GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Minutes_Mail_Check))
-            intIntervalMinutesFilesSQL = CInt(GetConfigurationSettingString(AppDomain.CurrentDomain.BaseDirectory & "ReportRunnerServer.ini", Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Minutes_File_SQL_Check))
+            intIntervalMinutesMail = CInt(GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Minutes_Mail_Check))
+            intIntervalMinutesFilesSQL = CInt(GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Minutes_File_SQL_Check))
 
             EventLog.WriteEntry(MY_SERVICE_NAME, "The configuration settings for the service have been read.", EventLogEntryType.Information)
             EventLog.WriteEntry(MY_SERVICE_NAME, "String Executable Path And File Name: " & strExecutablePathAndFileName, EventLogEntryType.Information)

@@ -1,0 +1,61 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "17.0.0.0"),
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),
+     Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Private resourceCulture As Global.System.Globalization.CultureInfo
+
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("jnReportRunnerService.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+        Friend Property Culture() As Global.System.Globalization.CultureInfo
+            Get
+                Return resourceCulture
+            End Get
+            Set(ByVal value As Global.System.Globalization.CultureInfo)
+                resourceCulture = value
+            End Set
+        End Property
+
+        Friend ReadOnly Property Processing_For_Auto_Print_Events() As String
+            Get
+                Return ResourceManager.GetString("Processing_For_Auto_Print_Events", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Processing_For_Mail_Events() As String
+            Get
+                Return ResourceManager.GetString("Processing_For_Mail_Events", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Processing_For_File_System_Delivery_Events() As String
+            Get
+                Return ResourceManager.GetString("Processing_For_File_System_Delivery_Events", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Processing_For_SQL_Delivery_Events() As String
+            Get
+                Return ResourceManager.GetString("Processing_For_SQL_Delivery_Events", resourceCulture)
+            End Get
+        End Property
+
+    End Module
+End Namespace
