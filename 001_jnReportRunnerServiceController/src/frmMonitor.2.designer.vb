@@ -12,9 +12,9 @@ Partial Class frmMonitor
     Friend WithEvents ReflectionImageError As DevComponents.DotNetBar.Controls.ReflectionImage
     Friend WithEvents ReflectionImageInput As DevComponents.DotNetBar.Controls.ReflectionImage
     Friend WithEvents Timer1RefreshQueues As System.Windows.Forms.Timer
-    Friend WithEvents ListViewProcessed As System.Windows.Forms.ListBox
-    Friend WithEvents ListViewError As System.Windows.Forms.ListBox
-    Friend WithEvents ListViewInput As System.Windows.Forms.ListBox
+    Friend WithEvents ListViewProcessed As QueueListBox
+    Friend WithEvents ListViewError As QueueListBox
+    Friend WithEvents ListViewInput As QueueListBox
     Friend WithEvents SuperTooltip1 As DevComponents.DotNetBar.SuperTooltip
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
@@ -34,4 +34,12 @@ Partial Class frmMonitor
     Friend WithEvents LabelX3 As DevComponents.DotNetBar.LabelX
     Friend WithEvents LabelFile As System.Windows.Forms.Label
     Friend WithEvents LabelMail As System.Windows.Forms.Label
+    Friend WithEvents rbInputSortNewestToOldest As System.Windows.Forms.RadioButton
+    Friend WithEvents rbInputSortOldestToNewest As System.Windows.Forms.RadioButton
+    Friend WithEvents rbErrorSortNewestToOldest As System.Windows.Forms.RadioButton
+    Friend WithEvents rbErrorSortOldestToNewest As System.Windows.Forms.RadioButton
+    Friend WithEvents rbProcessedSortNewestToOldest As System.Windows.Forms.RadioButton
+    Friend WithEvents rbProcessedSortOldestToNewest As System.Windows.Forms.RadioButton
+    Friend WithEvents updLastUpdateLogger As LogFileView
+    Friend WithEvents btnShowLogger As jnWindowsControlsLibrary.jnButtonControl
 End Class

@@ -12,18 +12,18 @@ Partial Public Class frmMonitor
 
 
     Private Sub jnRefreshQueues()
-        ListBoxInputQueue.BeginUpdate()
-        ListBoxInputQueue.Items.Clear()
+        ListViewInput.BeginUpdate()
+        ListViewInput.Items.Clear()
 
         Dim iProcessingCount As Integer
         For Each strFileName As String In jnLoadAndSortInputDirectoryFiles(strInputDirectory, rbInputSortNewestToOldest.Checked)
 
             iProcessingCount += 1
-            ListBoxInputQueue.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
+            ListViewInput.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
             ' Lets the window repaint and take input while a long queue is being read.
             Application.DoEvents()
         Next
-        ListBoxInputQueue.EndUpdate()
+        ListViewInput.EndUpdate()
 
         ' This rereads the folder and counts only .xml files, so a folder holding only other files
         ' gets the empty caption.
@@ -33,18 +33,18 @@ Partial Public Class frmMonitor
             jnGroupboxSetTitle(GroupBoxInput, String.Format(My.Resources.strInputQueueCaption, iProcessingCount))
         End If
 
-        ListBoxErrorQueue.BeginUpdate()
-        ListBoxErrorQueue.Items.Clear()
+        ListViewError.BeginUpdate()
+        ListViewError.Items.Clear()
 
         Dim iErrorCount As Integer
 
         For Each strFileName As String In jnLoadAndSortInputDirectoryFiles(strErrorDirectory, rbErrorSortNewestToOldest.Checked)
 
             iErrorCount += 1
-            ListBoxErrorQueue.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
+            ListViewError.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
             Application.DoEvents()
         Next
-        ListBoxErrorQueue.EndUpdate()
+        ListViewError.EndUpdate()
 
         If jnIsDirectoryEmpty(strErrorDirectory) Then
             jnGroupboxSetTitle(GroupBoxError, My.Resources.strErrorQueueCaptionEmpty)
@@ -53,8 +53,8 @@ Partial Public Class frmMonitor
         End If
 
         Dim iCount As Integer = My.Settings.QueueCounterLimit
-        ListBoxProcessedQueue.BeginUpdate()
-        ListBoxProcessedQueue.Items.Clear()
+        ListViewProcessed.BeginUpdate()
+        ListViewProcessed.Items.Clear()
         For Each strFileName As String In jnLoadAndSortInputDirectoryFiles(strProcessedDirectory, rbProcessedSortNewestToOldest.Checked)
 
             ' Each listed file adds 10 to a counter that starts at QueueCounterLimit, and listing
@@ -62,10 +62,10 @@ Partial Public Class frmMonitor
             iCount += 10
             If iCount > 1000 Then Exit For
 
-            ListBoxProcessedQueue.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
+            ListViewProcessed.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
             Application.DoEvents()
         Next
-        ListBoxProcessedQueue.EndUpdate()
+        ListViewProcessed.EndUpdate()
 
         If jnIsDirectoryEmpty(strProcessedDirectory) Then
             jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strCompletedQueueCaptionEmpty)
@@ -77,15 +77,15 @@ Partial Public Class frmMonitor
     Private Function jnLoadAndSortInputDirectoryFiles(ByVal strDirectory As String, ByVal bNewestToOldest As Boolean) As Array
         Dim strWorkSpool() As String = IO.Directory.GetFiles(strDirectory, "*.xml")
 
-        Dim strWorkSpoolSortList() As String = {""}
-        Dim strWorkSpoolSortDateList() As Date = {Now}
+        Dim strWorkSpoolSortList() As String = {}
+        Dim strWorkSpoolSortDateList() As Date = {}
 
         Dim i As Integer
         For Each strFileName As String In strWorkSpool
 
             Dim file As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(strFileName)
-            ReDim Preserve strWorkSpoolSortList(i + 1)
-            ReDim Preserve strWorkSpoolSortDateList(i + 1)
+            ReDim Preserve strWorkSpoolSortList(i)
+            ReDim Preserve strWorkSpoolSortDateList(i)
 
             strWorkSpoolSortList.SetValue(strFileName, i)
             strWorkSpoolSortDateList.SetValue(file.LastWriteTime, i)
@@ -113,9 +113,9 @@ Partial Public Class frmMonitor
         Return IO.Path.GetFileName(jnGetDelimitedField(jnGetDelimitedField(IO.File.ReadAllText(strFileName), 1, "<ReportFile>"), 0, "</ReportFile>"))
     End Function
 
-    Private Sub JnButtonOK_Click(sender As Object, e As EventArgs)
+    Private Sub JnButtonOK_Click(sender As Object, e As EventArgs) Handles JnButtonOK.Click
         ' Stops the timer first so no refresh runs against a closing form.
-        TimerRefresh.Stop()
+        Timer1RefreshQueues.Stop()
 
         Me.Close()
     End Sub

@@ -6,7 +6,7 @@ Imports jnGeneralLibrary46
 Partial Public Class frmMonitor
     Inherits DevComponents.DotNetBar.Office2007Form
 
-    Private Sub frmMonitor_Load(sender As Object, e As EventArgs)
+    Private Sub frmMonitor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' All three queues are subfolders of the same input folder under the working directory.
         ' The paths are fixed here at load, so the clear and requeue handlers always use these
@@ -30,7 +30,7 @@ Partial Public Class frmMonitor
         End If
 
         ' Fill the queues once now so the window does not wait for the first timer tick.
-        RefreshQueues(Me)
+        jnRefreshQueues()
 
         Timer1RefreshQueues.Start()
 
@@ -50,23 +50,23 @@ Partial Public Class frmMonitor
 
     End Sub
 
-    Private Sub Timer1RefreshQueues_Tick(sender As Object, e As EventArgs)
-        RefreshQueues(Me)
+    Private Sub Timer1RefreshQueues_Tick(sender As Object, e As EventArgs) Handles Timer1RefreshQueues.Tick
+        jnRefreshQueues()
     End Sub
 
-    Private Sub JnButtonClearInput_Click(sender As Object, e As EventArgs)
-        ClearInputDirectory(Me, strInputDirectory)
+    Private Sub JnButtonClearInput_Click(sender As Object, e As EventArgs) Handles JnButtonClearInput.Click
+        jnDeleteDirectoryFiles(strInputDirectory)
     End Sub
 
-    Private Sub JnButtonClearError_Click(sender As Object, e As EventArgs)
-        ClearInputDirectory(Me, strErrorDirectory)
+    Private Sub JnButtonClearError_Click(sender As Object, e As EventArgs) Handles JnButtonClearError.Click
+        jnDeleteDirectoryFiles(strErrorDirectory)
     End Sub
 
-    Private Sub JnButtonClearProcessed_Click(sender As Object, e As EventArgs)
-        ClearInputDirectory(Me, strProcessedDirectory)
+    Private Sub JnButtonClearProcessed_Click(sender As Object, e As EventArgs) Handles JnButtonClearProcessed.Click
+        jnDeleteDirectoryFiles(strProcessedDirectory)
     End Sub
 
-    Private Sub JnButtonOpenInputQueue_Click(sender As Object, e As EventArgs)
+    Private Sub JnButtonOpenInputQueue_Click(sender As Object, e As EventArgs) Handles JnButtonOpenQueues.Click
         ' Opens the control file in the InputQueue_v2 subfolder with its associated program.
         Call Process.Start(JoinPath(strInputDirectory, "InputQueue_v2", reqInputFolder.ProessingControlFileName))
     End Sub
@@ -97,7 +97,7 @@ Partial Public Class frmMonitor
         End Try
     End Sub
 
-    Private Sub JnButtonOpenServices_Click(sender As Object, e As EventArgs)
+    Private Sub JnButtonOpenServices_Click(sender As Object, e As EventArgs) Handles JnButtonOpenServices.Click
         Try
             ' Relies on Windows opening the .msc file with its console; a failure is fatal here
             ' too.
@@ -108,7 +108,7 @@ Partial Public Class frmMonitor
         End Try
     End Sub
 
-    Private Sub JnButtonOpenEventViewer_Click(sender As Object, e As EventArgs)
+    Private Sub JnButtonOpenEventViewer_Click(sender As Object, e As EventArgs) Handles JnButtonOpenEventViewer.Click
         Try
             Call Process.Start("Eventvwr.msc")
         Catch ex As Exception
@@ -117,7 +117,7 @@ Partial Public Class frmMonitor
         End Try
     End Sub
 
-    Private Sub ListViewError_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub ListViewError_DoubleClick(sender As Object, e As EventArgs) Handles ListViewError.DoubleClick
         Dim strFullPath As String = ""
         If listViewError.SelectedItems.Count > 0 Then
             ' The item Name holds the request's full path, not the shown text. Only the first
@@ -129,14 +129,14 @@ Partial Public Class frmMonitor
             Dim req As reqInputFolder = reqInputFolder.DeserializeRequest(strFullPath)
             req.SerializeRequest(JoinPath(strInputDirectory, req.MainTxt24_TransIdent & reqInputFolder.reqfileext))
             IO.File.Delete(strFullPath)
-            RefreshQueues(Me)
+            jnRefreshQueues()
             Call ProcessingLogEvent(Me, strFullPath)
             listViewError.Enabled = True
             Timer1RefreshQueues.Start()
         End If
     End Sub
 
-    Private Sub ListViewInput_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub ListViewInput_DoubleClick(sender As Object, e As EventArgs) Handles ListViewInput.DoubleClick
         Dim strFullPath As String = ""
         If listViewInput.SelectedItems.Count > 0 Then
             strFullPath = listViewInput.SelectedItems(0).Name
@@ -144,14 +144,14 @@ Partial Public Class frmMonitor
             Dim req As reqInputFolder = reqInputFolder.DeserializeRequest(strFullPath)
             req.SerializeRequest(JoinPath(strInputDirectory, req.MainTxt24_TransIdent & reqInputFolder.reqfileext))
             IO.File.Delete(strFullPath)
-            RefreshQueues(Me)
+            jnRefreshQueues()
             Call ProcessingLogEvent(Me, strFullPath)
             listViewInput.Enabled = True
             Timer1RefreshQueues.Start()
         End If
     End Sub
 
-    Private Sub ListViewProcessed_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub ListViewProcessed_DoubleClick(sender As Object, e As EventArgs) Handles ListViewProcessed.DoubleClick
         Dim strFullPath As String = ""
         If listViewProcessed.SelectedItems.Count > 0 Then
             strFullPath = listViewProcessed.SelectedItems(0).Name
@@ -159,7 +159,7 @@ Partial Public Class frmMonitor
             Dim req As reqInputFolder = reqInputFolder.DeserializeRequest(strFullPath)
             req.SerializeRequest(JoinPath(strInputDirectory, req.MainTxt24_TransIdent & reqInputFolder.reqfileext))
             IO.File.Delete(strFullPath)
-            RefreshQueues(Me)
+            jnRefreshQueues()
             Call ProcessingLogEvent(Me, strFullPath)
             listViewProcessed.Enabled = True
             Timer1RefreshQueues.Start()

@@ -61,6 +61,30 @@ Partial Class frmMonitor
         Me.SideNav = New DevComponents.DotNetBar.Controls.SideNav()
         Me.RibbonClientPanel6 = New DevComponents.DotNetBar.RibbonPanel()
         Me.SideNavPanelProxy = New DevComponents.DotNetBar.SideNavPanel()
+        Me.PanelTop = New System.Windows.Forms.Panel()
+        Me.PanelBottom = New System.Windows.Forms.Panel()
+        Me.GroupBoxInput = New System.Windows.Forms.GroupBox()
+        Me.GroupBoxError = New System.Windows.Forms.GroupBox()
+        Me.GroupBoxProcessed = New System.Windows.Forms.GroupBox()
+        Me.ListViewInput = New QueueListBox()
+        Me.ListViewError = New QueueListBox()
+        Me.ListViewProcessed = New QueueListBox()
+        Me.rbInputSortNewestToOldest = New System.Windows.Forms.RadioButton()
+        Me.rbInputSortOldestToNewest = New System.Windows.Forms.RadioButton()
+        Me.rbErrorSortNewestToOldest = New System.Windows.Forms.RadioButton()
+        Me.rbErrorSortOldestToNewest = New System.Windows.Forms.RadioButton()
+        Me.rbProcessedSortNewestToOldest = New System.Windows.Forms.RadioButton()
+        Me.rbProcessedSortOldestToNewest = New System.Windows.Forms.RadioButton()
+        Me.JnButtonClearInput = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonClearError = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonClearProcessed = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.updLastUpdateLogger = New LogFileView()
+        Me.btnShowLogger = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonOpenQueues = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonOpenServices = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonOpenEventViewer = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.JnButtonOK = New jnWindowsControlsLibrary.jnButtonControl()
+        Me.Timer1RefreshQueues = New System.Windows.Forms.Timer(Me.components)
         Me.RibbonControl.SuspendLayout()
         Me.ribPanOptionsGroup.SuspendLayout()
         Me.rbpRunnerServer.SuspendLayout()
@@ -71,6 +95,11 @@ Partial Class frmMonitor
         Me.ribPanMain.SuspendLayout()
         Me.SideNav.SuspendLayout()
         Me.RibbonClientPanel6.SuspendLayout()
+        Me.PanelTop.SuspendLayout()
+        Me.PanelBottom.SuspendLayout()
+        Me.GroupBoxInput.SuspendLayout()
+        Me.GroupBoxError.SuspendLayout()
+        Me.GroupBoxProcessed.SuspendLayout()
         Me.SuspendLayout()
         '
         'RibbonControl
@@ -631,11 +660,247 @@ Partial Class frmMonitor
         Me.SideNavPanelProxy.Size = New System.Drawing.Size(1067, 583)
         Me.SideNavPanelProxy.TabIndex = 1
         '
+        'PanelTop
+        '
+        Me.PanelTop.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.PanelTop.Controls.Add(Me.GroupBoxInput)
+        Me.PanelTop.Controls.Add(Me.GroupBoxError)
+        Me.PanelTop.Controls.Add(Me.GroupBoxProcessed)
+        Me.PanelTop.Location = New System.Drawing.Point(0, 0)
+        Me.PanelTop.Name = "PanelTop"
+        Me.PanelTop.Size = New System.Drawing.Size(1260, 560)
+        Me.PanelTop.TabIndex = 3
+        '
+        'GroupBoxInput
+        '
+        Me.GroupBoxInput.Controls.Add(Me.rbInputSortNewestToOldest)
+        Me.GroupBoxInput.Controls.Add(Me.rbInputSortOldestToNewest)
+        Me.GroupBoxInput.Controls.Add(Me.ListViewInput)
+        Me.GroupBoxInput.Controls.Add(Me.JnButtonClearInput)
+        Me.GroupBoxInput.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBoxInput.Name = "GroupBoxInput"
+        Me.GroupBoxInput.Size = New System.Drawing.Size(408, 544)
+        Me.GroupBoxInput.TabIndex = 0
+        Me.GroupBoxInput.TabStop = False
+        Me.GroupBoxInput.Text = "Input Queue"
+        '
+        'rbInputSortNewestToOldest
+        '
+        Me.rbInputSortNewestToOldest.AutoSize = True
+        Me.rbInputSortNewestToOldest.Checked = True
+        Me.rbInputSortNewestToOldest.Location = New System.Drawing.Point(8, 22)
+        Me.rbInputSortNewestToOldest.Name = "rbInputSortNewestToOldest"
+        Me.rbInputSortNewestToOldest.TabIndex = 0
+        Me.rbInputSortNewestToOldest.TabStop = True
+        Me.rbInputSortNewestToOldest.Text = "Newest first"
+        '
+        'rbInputSortOldestToNewest
+        '
+        Me.rbInputSortOldestToNewest.AutoSize = True
+        Me.rbInputSortOldestToNewest.Location = New System.Drawing.Point(140, 22)
+        Me.rbInputSortOldestToNewest.Name = "rbInputSortOldestToNewest"
+        Me.rbInputSortOldestToNewest.TabIndex = 1
+        Me.rbInputSortOldestToNewest.Text = "Oldest first"
+        '
+        'ListViewInput
+        '
+        Me.ListViewInput.FormattingEnabled = True
+        Me.ListViewInput.IntegralHeight = False
+        Me.ListViewInput.Location = New System.Drawing.Point(8, 50)
+        Me.ListViewInput.Name = "ListViewInput"
+        Me.ListViewInput.Size = New System.Drawing.Size(392, 446)
+        Me.ListViewInput.TabIndex = 2
+        '
+        'JnButtonClearInput
+        '
+        Me.JnButtonClearInput.Location = New System.Drawing.Point(8, 504)
+        Me.JnButtonClearInput.Name = "JnButtonClearInput"
+        Me.JnButtonClearInput.Size = New System.Drawing.Size(120, 30)
+        Me.JnButtonClearInput.TabIndex = 3
+        Me.JnButtonClearInput.Text = "Clear"
+        Me.JnButtonClearInput.UseVisualStyleBackColor = True
+        '
+        'GroupBoxError
+        '
+        Me.GroupBoxError.Controls.Add(Me.rbErrorSortNewestToOldest)
+        Me.GroupBoxError.Controls.Add(Me.rbErrorSortOldestToNewest)
+        Me.GroupBoxError.Controls.Add(Me.ListViewError)
+        Me.GroupBoxError.Controls.Add(Me.JnButtonClearError)
+        Me.GroupBoxError.Location = New System.Drawing.Point(424, 8)
+        Me.GroupBoxError.Name = "GroupBoxError"
+        Me.GroupBoxError.Size = New System.Drawing.Size(408, 544)
+        Me.GroupBoxError.TabIndex = 1
+        Me.GroupBoxError.TabStop = False
+        Me.GroupBoxError.Text = "Error Queue"
+        '
+        'rbErrorSortNewestToOldest
+        '
+        Me.rbErrorSortNewestToOldest.AutoSize = True
+        Me.rbErrorSortNewestToOldest.Checked = True
+        Me.rbErrorSortNewestToOldest.Location = New System.Drawing.Point(8, 22)
+        Me.rbErrorSortNewestToOldest.Name = "rbErrorSortNewestToOldest"
+        Me.rbErrorSortNewestToOldest.TabIndex = 0
+        Me.rbErrorSortNewestToOldest.TabStop = True
+        Me.rbErrorSortNewestToOldest.Text = "Newest first"
+        '
+        'rbErrorSortOldestToNewest
+        '
+        Me.rbErrorSortOldestToNewest.AutoSize = True
+        Me.rbErrorSortOldestToNewest.Location = New System.Drawing.Point(140, 22)
+        Me.rbErrorSortOldestToNewest.Name = "rbErrorSortOldestToNewest"
+        Me.rbErrorSortOldestToNewest.TabIndex = 1
+        Me.rbErrorSortOldestToNewest.Text = "Oldest first"
+        '
+        'ListViewError
+        '
+        Me.ListViewError.FormattingEnabled = True
+        Me.ListViewError.IntegralHeight = False
+        Me.ListViewError.Location = New System.Drawing.Point(8, 50)
+        Me.ListViewError.Name = "ListViewError"
+        Me.ListViewError.Size = New System.Drawing.Size(392, 446)
+        Me.ListViewError.TabIndex = 2
+        '
+        'JnButtonClearError
+        '
+        Me.JnButtonClearError.Location = New System.Drawing.Point(8, 504)
+        Me.JnButtonClearError.Name = "JnButtonClearError"
+        Me.JnButtonClearError.Size = New System.Drawing.Size(120, 30)
+        Me.JnButtonClearError.TabIndex = 3
+        Me.JnButtonClearError.Text = "Clear"
+        Me.JnButtonClearError.UseVisualStyleBackColor = True
+        '
+        'GroupBoxProcessed
+        '
+        Me.GroupBoxProcessed.Controls.Add(Me.rbProcessedSortNewestToOldest)
+        Me.GroupBoxProcessed.Controls.Add(Me.rbProcessedSortOldestToNewest)
+        Me.GroupBoxProcessed.Controls.Add(Me.ListViewProcessed)
+        Me.GroupBoxProcessed.Controls.Add(Me.JnButtonClearProcessed)
+        Me.GroupBoxProcessed.Location = New System.Drawing.Point(840, 8)
+        Me.GroupBoxProcessed.Name = "GroupBoxProcessed"
+        Me.GroupBoxProcessed.Size = New System.Drawing.Size(408, 544)
+        Me.GroupBoxProcessed.TabIndex = 2
+        Me.GroupBoxProcessed.TabStop = False
+        Me.GroupBoxProcessed.Text = "Processed Queue"
+        '
+        'rbProcessedSortNewestToOldest
+        '
+        Me.rbProcessedSortNewestToOldest.AutoSize = True
+        Me.rbProcessedSortNewestToOldest.Checked = True
+        Me.rbProcessedSortNewestToOldest.Location = New System.Drawing.Point(8, 22)
+        Me.rbProcessedSortNewestToOldest.Name = "rbProcessedSortNewestToOldest"
+        Me.rbProcessedSortNewestToOldest.TabIndex = 0
+        Me.rbProcessedSortNewestToOldest.TabStop = True
+        Me.rbProcessedSortNewestToOldest.Text = "Newest first"
+        '
+        'rbProcessedSortOldestToNewest
+        '
+        Me.rbProcessedSortOldestToNewest.AutoSize = True
+        Me.rbProcessedSortOldestToNewest.Location = New System.Drawing.Point(140, 22)
+        Me.rbProcessedSortOldestToNewest.Name = "rbProcessedSortOldestToNewest"
+        Me.rbProcessedSortOldestToNewest.TabIndex = 1
+        Me.rbProcessedSortOldestToNewest.Text = "Oldest first"
+        '
+        'ListViewProcessed
+        '
+        Me.ListViewProcessed.FormattingEnabled = True
+        Me.ListViewProcessed.IntegralHeight = False
+        Me.ListViewProcessed.Location = New System.Drawing.Point(8, 50)
+        Me.ListViewProcessed.Name = "ListViewProcessed"
+        Me.ListViewProcessed.Size = New System.Drawing.Size(392, 446)
+        Me.ListViewProcessed.TabIndex = 2
+        '
+        'JnButtonClearProcessed
+        '
+        Me.JnButtonClearProcessed.Location = New System.Drawing.Point(8, 504)
+        Me.JnButtonClearProcessed.Name = "JnButtonClearProcessed"
+        Me.JnButtonClearProcessed.Size = New System.Drawing.Size(120, 30)
+        Me.JnButtonClearProcessed.TabIndex = 3
+        Me.JnButtonClearProcessed.Text = "Clear"
+        Me.JnButtonClearProcessed.UseVisualStyleBackColor = True
+        '
+        'PanelBottom
+        '
+        Me.PanelBottom.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.PanelBottom.Controls.Add(Me.updLastUpdateLogger)
+        Me.PanelBottom.Controls.Add(Me.btnShowLogger)
+        Me.PanelBottom.Controls.Add(Me.JnButtonOpenQueues)
+        Me.PanelBottom.Controls.Add(Me.JnButtonOpenServices)
+        Me.PanelBottom.Controls.Add(Me.JnButtonOpenEventViewer)
+        Me.PanelBottom.Controls.Add(Me.JnButtonOK)
+        Me.PanelBottom.Location = New System.Drawing.Point(0, 560)
+        Me.PanelBottom.Name = "PanelBottom"
+        Me.PanelBottom.Size = New System.Drawing.Size(1260, 153)
+        Me.PanelBottom.TabIndex = 4
+        '
+        'updLastUpdateLogger
+        '
+        Me.updLastUpdateLogger.Location = New System.Drawing.Point(8, 8)
+        Me.updLastUpdateLogger.Multiline = True
+        Me.updLastUpdateLogger.Name = "updLastUpdateLogger"
+        Me.updLastUpdateLogger.ReadOnly = True
+        Me.updLastUpdateLogger.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.updLastUpdateLogger.Size = New System.Drawing.Size(824, 137)
+        Me.updLastUpdateLogger.TabIndex = 0
+        '
+        'btnShowLogger
+        '
+        Me.btnShowLogger.Location = New System.Drawing.Point(840, 8)
+        Me.btnShowLogger.Name = "btnShowLogger"
+        Me.btnShowLogger.Size = New System.Drawing.Size(132, 32)
+        Me.btnShowLogger.TabIndex = 1
+        Me.btnShowLogger.Text = "Log"
+        Me.btnShowLogger.UseVisualStyleBackColor = True
+        '
+        'JnButtonOpenQueues
+        '
+        Me.JnButtonOpenQueues.Location = New System.Drawing.Point(980, 8)
+        Me.JnButtonOpenQueues.Name = "JnButtonOpenQueues"
+        Me.JnButtonOpenQueues.Size = New System.Drawing.Size(132, 32)
+        Me.JnButtonOpenQueues.TabIndex = 2
+        Me.JnButtonOpenQueues.Text = "Control File"
+        Me.JnButtonOpenQueues.UseVisualStyleBackColor = True
+        '
+        'JnButtonOpenServices
+        '
+        Me.JnButtonOpenServices.Location = New System.Drawing.Point(1120, 8)
+        Me.JnButtonOpenServices.Name = "JnButtonOpenServices"
+        Me.JnButtonOpenServices.Size = New System.Drawing.Size(132, 32)
+        Me.JnButtonOpenServices.TabIndex = 3
+        Me.JnButtonOpenServices.Text = "Services"
+        Me.JnButtonOpenServices.UseVisualStyleBackColor = True
+        '
+        'JnButtonOpenEventViewer
+        '
+        Me.JnButtonOpenEventViewer.Location = New System.Drawing.Point(840, 48)
+        Me.JnButtonOpenEventViewer.Name = "JnButtonOpenEventViewer"
+        Me.JnButtonOpenEventViewer.Size = New System.Drawing.Size(132, 32)
+        Me.JnButtonOpenEventViewer.TabIndex = 4
+        Me.JnButtonOpenEventViewer.Text = "Event Viewer"
+        Me.JnButtonOpenEventViewer.UseVisualStyleBackColor = True
+        '
+        'JnButtonOK
+        '
+        Me.JnButtonOK.Location = New System.Drawing.Point(980, 48)
+        Me.JnButtonOK.Name = "JnButtonOK"
+        Me.JnButtonOK.Size = New System.Drawing.Size(132, 32)
+        Me.JnButtonOK.TabIndex = 5
+        Me.JnButtonOK.Text = "OK"
+        Me.JnButtonOK.UseVisualStyleBackColor = True
+        '
+        'Timer1RefreshQueues
+        '
+        Me.Timer1RefreshQueues.Interval = 5000
+        '
         'frmMonitor
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1260, 713)
+        Me.Controls.Add(Me.PanelTop)
+        Me.Controls.Add(Me.PanelBottom)
         Me.Controls.Add(Me.SideNav)
         Me.Controls.Add(Me.RibbonControl)
         Me.EnableGlass = False
@@ -647,6 +912,15 @@ Partial Class frmMonitor
         Me.Name = "frmMonitor"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Monitor"
+        Me.PanelTop.ResumeLayout(False)
+        Me.PanelBottom.ResumeLayout(False)
+        Me.PanelBottom.PerformLayout()
+        Me.GroupBoxInput.ResumeLayout(False)
+        Me.GroupBoxInput.PerformLayout()
+        Me.GroupBoxError.ResumeLayout(False)
+        Me.GroupBoxError.PerformLayout()
+        Me.GroupBoxProcessed.ResumeLayout(False)
+        Me.GroupBoxProcessed.PerformLayout()
         Me.RibbonControl.ResumeLayout(False)
         Me.ribPanOptionsGroup.ResumeLayout(False)
         Me.rbpRunnerServer.ResumeLayout(False)
@@ -661,4 +935,55 @@ Partial Class frmMonitor
 
     End Sub
 
+    Friend WithEvents RibbonControl As DevComponents.DotNetBar.RibbonControl
+    Friend WithEvents ribPanOptionsGroup As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents rbpRunnerServer As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents btnRunnerServerStop As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerStart As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerRestart As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerGet As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerCancel As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerViewXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerSetXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnEditRunnerServerXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerEnableDDDisable As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerEnableRefresh As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerEnabled As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServerDisable As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents rbiRunnerServer As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonBar1 As DevComponents.DotNetBar.RibbonBar
+    Friend WithEvents btnKillRunnerServer As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonClientPanel2 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonPanel1 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonClientPanel10 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents clsRunnerServices As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents btnRunnerServiceStop As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceStart As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceRestart As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceGet As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceCancel As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceViewXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceSetXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceEnableRefresh As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceEnableDDDisable As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceEnabled As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnRunnerServiceDisable As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnEditRunnerServiceXMLConfig As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents RibbonClientPanel15 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents RibbonTabItem2 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonTabItem3 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonTabItem5 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonTabItem6 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents RibbonTabItem7 As DevComponents.DotNetBar.RibbonTabItem
+    Friend WithEvents ribPanMain As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents ButtonItem10 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents SideNavItemMonitorDashboard As DevComponents.DotNetBar.SideNavItem
+    Friend WithEvents SideNavItem1 As DevComponents.DotNetBar.SideNavItem
+    Friend WithEvents ToolTipRunnerServer As DevComponents.DotNetBar.SuperTooltip
+    Friend WithEvents ToolTipRunnerService As DevComponents.DotNetBar.SuperTooltip
+    Friend WithEvents ToolTipProxyServer As DevComponents.DotNetBar.SuperTooltip
+    Friend WithEvents StyleManager As DevComponents.DotNetBar.StyleManager
+    Friend WithEvents SideNav As DevComponents.DotNetBar.Controls.SideNav
+    Friend WithEvents RibbonClientPanel6 As DevComponents.DotNetBar.RibbonPanel
+    Friend WithEvents SideNavPanelProxy As DevComponents.DotNetBar.SideNavPanel
 End Class

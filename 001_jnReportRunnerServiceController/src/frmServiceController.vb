@@ -224,10 +224,10 @@ Public Class frmServiceController
         My.Forms.frmPleaseWait.Show(Me)
         ' Lets the wait form paint before ShowDialog blocks this handler.
         My.Application.DoEvents()
-        Dim dlgResult As DialogResult = My.Forms.frmServiceMonitor.ShowDialog(Me)
+        Dim dlgResult As DialogResult = My.Forms.frmMonitor.ShowDialog(Me)
         Me.DisplayMonitorToolStripMenuItem.Enabled = True
         ' Disposing the default instances makes the next My.Forms access create fresh forms.
-        My.Forms.frmServiceMonitor.Dispose()
+        My.Forms.frmMonitor.Dispose()
         My.Forms.frmPleaseWait.Dispose()
     End Sub
 
