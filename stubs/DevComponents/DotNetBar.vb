@@ -10,18 +10,14 @@ Imports System.Windows.Forms
 Namespace DevComponents.DotNetBar
 
     Public Enum eItemAlignment
-        Near
-        Center
         Far
     End Enum
 
     Public Enum eSideAlignment
         Top
-        Bottom
     End Enum
 
     Public Enum eStyle
-        Office2007Blue
         OfficeSkyBlue2016
     End Enum
 

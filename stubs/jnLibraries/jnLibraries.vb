@@ -17,7 +17,6 @@ Namespace jnGeneralLibrary46
         End Enum
 
         Public Enum eDialogResult
-            OK = MsgBoxResult.Ok
             Cancel = MsgBoxResult.Cancel
         End Enum
 
@@ -46,7 +45,6 @@ Namespace jnReportRunnerLibrary46
 
     Public Enum eForeColor
         Black
-        White
     End Enum
 
     Public Class QueueFolders
