@@ -142,12 +142,9 @@ Namespace DevComponents.DotNetBar
     Namespace Metro.ColorTables
 
         Public Class MetroColorGeneratorParameters
+            ' The colours only tint the real library's drawing, which this stand-in does not do.
             Public Sub New(ByVal canvasColor As Color, ByVal baseColor As Color)
-                Me.CanvasColor = canvasColor
-                Me.BaseColor = baseColor
             End Sub
-            Public ReadOnly Property CanvasColor As Color
-            Public ReadOnly Property BaseColor As Color
         End Class
 
     End Namespace
