@@ -34,7 +34,7 @@ Namespace jnGeneralLibrary46
 
         ' Ends the program; the caller has shown the error.
         Public Sub ProcessFatalError()
-            Application.Exit()
+            Environment.Exit(1)
         End Sub
 
     End Module
