@@ -32,9 +32,10 @@ Namespace jnGeneralLibrary46
             IO.File.Delete(strFile)
         End Sub
 
-        ' Ends the program; the caller has shown the error.
+        ' Ends the program's process; the caller has shown the error. (Under Mono, Environment.Exit
+        ' with windows open hangs: the finalizer thread blocks on the X connection.)
         Public Sub ProcessFatalError()
-            Environment.Exit(1)
+            Diagnostics.Process.GetCurrentProcess().Kill()
         End Sub
 
     End Module
