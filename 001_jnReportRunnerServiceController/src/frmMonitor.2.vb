@@ -53,6 +53,7 @@ Partial Public Class frmMonitor
         End If
 
         Dim iCount As Integer = My.Settings.QueueCounterLimit
+        Dim iProcessedCount As Integer
         ListViewProcessed.BeginUpdate()
         ListViewProcessed.Items.Clear()
         For Each strFileName As String In jnLoadAndSortInputDirectoryFiles(strProcessedDirectory, rbProcessedSortNewestToOldest.Checked)
@@ -62,6 +63,7 @@ Partial Public Class frmMonitor
             iCount += 10
             If iCount > 1000 Then Exit For
 
+            iProcessedCount += 1
             ListViewProcessed.Items.Add(New jnListBoxItemObject(jnLoadXMLTextAndParseAndReturnRPTFileName(strFileName), strFileName))
             Application.DoEvents()
         Next
@@ -70,7 +72,7 @@ Partial Public Class frmMonitor
         If jnIsDirectoryEmpty(strProcessedDirectory) Then
             jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strCompletedQueueCaptionEmpty)
         Else
-            jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strQueueruntimessincestart + iProcessingCount.ToString)
+            jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strQueueruntimessincestart + iProcessedCount.ToString)
         End If
     End Sub
 

@@ -142,8 +142,10 @@ Partial Public Class frmMonitor
             strFullPath = listViewInput.SelectedItems(0).Name
             listViewInput.Enabled = False
             Dim req As reqInputFolder = reqInputFolder.DeserializeRequest(strFullPath)
-            req.SerializeRequest(JoinPath(strInputDirectory, req.MainTxt24_TransIdent & reqInputFolder.reqfileext))
-            IO.File.Delete(strFullPath)
+            Dim strRequeuedPath As String = JoinPath(strInputDirectory, req.MainTxt24_TransIdent & reqInputFolder.reqfileext)
+            req.SerializeRequest(strRequeuedPath)
+            ' A request already named after its transaction ident was just rewritten in place.
+            If String.Compare(strRequeuedPath, strFullPath, True) <> 0 Then IO.File.Delete(strFullPath)
             jnRefreshQueues()
             Call ProcessingLogEvent(Me, strFullPath)
             listViewInput.Enabled = True

@@ -193,7 +193,7 @@ Public Class frmServiceController
             Me.StartServiceToolStripMenuItem.Enabled = True
             Me.StopServiceToolStripMenuItem.Enabled = False
             Me.ResumeToolStripMenuItem.Enabled = False
-            Me.PauseServiceToolStripMenuItem.Enabled = True
+            Me.PauseServiceToolStripMenuItem.Enabled = False
         ElseIf sStatusStr = UCase(goMsg.getMessage(6962)) Then
             Me.StartServiceToolStripMenuItem.Enabled = False
             Me.StopServiceToolStripMenuItem.Enabled = True
@@ -203,7 +203,7 @@ Public Class frmServiceController
             Me.StartServiceToolStripMenuItem.Enabled = True
             Me.StopServiceToolStripMenuItem.Enabled = False
             Me.ResumeToolStripMenuItem.Enabled = False
-            Me.PauseServiceToolStripMenuItem.Enabled = True
+            Me.PauseServiceToolStripMenuItem.Enabled = False
         End If
     End Sub
 

@@ -90,6 +90,17 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub DoubleClickKeepsAnInputItemAlreadyNamedAfterItsTransactionIdent()
+        Dim strQueued As String = Request("Input", "T7", 1)
+        IO.File.Move(strQueued, IO.Path.Combine(strQueues, "Input", "T7.xml"))
+        Open()
+        oMonitor.ListViewInput.SelectedIndex = 0
+        GetType(frmMonitor).GetMethod("ListViewInput_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oMonitor, {oMonitor.ListViewInput, EventArgs.Empty})
+        Assert.Contains("<ReportFile>C:\r\T7.rpt</ReportFile>", IO.File.ReadAllText(IO.Path.Combine(strQueues, "Input", "T7.xml")))
+        Assert.Equal({"T7.rpt"}, Shown(oMonitor.ListViewInput))
+    End Sub
+
+    <Fact>
     Public Sub OKClosesTheMonitor()
         Open()
         oMonitor.JnButtonOK.PerformClick()
