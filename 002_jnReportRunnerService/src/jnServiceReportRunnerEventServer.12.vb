@@ -367,7 +367,8 @@ Friend Enum EventIDsInformation
     intProcess20_Responding = 2002
     intProcess20_NotResponding = 2003
     intProcess20_DoesNotExist = 2004
-    intProcessRPTEvents_Responding = 2101
-    intProcessRPTEvents_NotResponding = 2102
-    intProcessRPTEvents_DoesNotExist = 2103
+    intProcessRPTEvents_Finished = 2101
+    intProcessRPTEvents_Responding = 2102
+    intProcessRPTEvents_NotResponding = 2103
+    intProcessRPTEvents_DoesNotExist = 2104
 End Enum

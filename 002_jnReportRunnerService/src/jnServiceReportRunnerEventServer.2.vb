@@ -17,7 +17,8 @@ Partial Public Class jnServiceReportRunnerEventServer
             EventLog.WriteEntry(MY_SERVICE_NAME, "Now start the timer if it was enabled on the last pause/stop.", EventLogEntryType.Information)
             ' The timer stays disabled from here until every setting is read and both paths are
             ' checked. A start that fails, whether by a missing path or by an exception in the
-            ' catch below, leaves it disabled, so no tick runs on stale or partial settings.
+            ' catch below, leaves it disabled and stops the service with exit code 1, so no tick
+            ' runs on stale or partial settings.
             mvTimer.Enabled = False
 
             'SO CHANGING THE VALUE OF ENABLED DOES NOT CAUSE REPEAT OF TIMER EVENTS, REMOVE AND REATTACH THE EVENT EACH START.
@@ -35,8 +36,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             strInputDirectoryToWatch = GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Batch_Watch_Folder, "Read the registry for the implied value which represents the directory to watch for files to input into batches.")
             ' The hours setting is scaled by the base constant, so a value of 2 gives twice
             ' DEFAULT_INTERVAL_SERVICE_BASE_TIMER_MILLISECONDS_HRS milliseconds. CDbl throws on an
-            ' empty or non-numeric value, and then the catch only logs it, so the service stays
-            ' running with the timer off.
+            ' empty or non-numeric value, and then the catch logs it and stops the service.
             mvTimer.Interval = DEFAULT_INTERVAL_SERVICE_BASE_TIMER_MILLISECONDS_HRS * CDbl(GetConfigurationSettingString(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReportRunnerServer.ini"), Registry_Report_Runner_Server_Key_Name, Registry_Report_Runner_Server_Service_Hours_Between, "Read the registry for the hours portion of the timer "))
             ' CInt throws on an empty or non-numeric value, with the same result as a bad hours
             ' setting. Values with a fraction are rounded.
@@ -111,6 +111,8 @@ Partial Public Class jnServiceReportRunnerEventServer
         Catch ex As Exception
             'GENERAL CATCH ALL ERROR HANDLERS GO AT THE END OF EACH SUB.
             EventLog.WriteEntry(MY_SERVICE_NAME, "OnStart Event Error Occurred " & vbCrLf & vbCrLf & ex.Message, EventLogEntryType.Error)
+            Me.ExitCode = 1     'EXIT 1
+            Me.Stop()           'STOP THE SERVICE
         End Try
 
     End Sub

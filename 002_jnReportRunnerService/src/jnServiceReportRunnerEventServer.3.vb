@@ -32,10 +32,10 @@ Partial Public Class jnServiceReportRunnerEventServer
         mvTimer.Enabled = False
         Dim strInputFileName As String = ""
 
-        ' counter holds the number of the slot whose WaitForExit was entered most recently. The
-        ' Catch block uses it to pick the one slot to release. It starts at 0, which matches no
-        ' Case, so an exception before any wait releases nothing. Dispatching a file does not
-        ' change it.
+        ' counter holds the number of the slot being started or whose WaitForExit was entered
+        ' most recently. The Catch block uses it to pick the one slot to release. It is 0, which
+        ' matches no Case, whenever no slot is being started or waited on, so such an exception
+        ' releases nothing.
         Dim counter As Integer = 0
         Dim bCommitToExit As Boolean = False
         While True
@@ -65,7 +65,9 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                             ' Both refresh calls run each time round this loop, including after
                             ' the waits below. The flag and count checks that follow therefore see
-                            ' refreshed values, not only the changes made in this method.
+                            ' refreshed values, not only the changes made in this method. No slot
+                            ' is being started or waited on here.
+                            counter = 0
                             jnRefreshProcessStates()
                             jnRefreshBatchProcessLimit()
 
@@ -120,6 +122,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                                     intMaxBatchProcesses = intMaxBatchProcesses - 1
 
                                     'Let's start a new process for this report. 
+                                    counter = 1
                                     _monitoredProcess1 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     ' Continue For ends both the inner loop and this file's
@@ -143,6 +146,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 2
                                     _monitoredProcess2 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -162,6 +166,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 3
                                     _monitoredProcess3 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -181,6 +186,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 4
                                     _monitoredProcess4 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
@@ -199,6 +205,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 5
                                     _monitoredProcess5 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
@@ -217,6 +224,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 6
                                     _monitoredProcess6 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
@@ -240,6 +248,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 7
                                     Process7 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
@@ -258,6 +267,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 8
                                     Process8 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
@@ -276,6 +286,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 9
                                     Process9 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -294,6 +305,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 10
                                     Process10 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -313,6 +325,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 11
                                     _process11 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -332,6 +345,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 12
                                     _process12 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -350,6 +364,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 13
                                     _process13 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -368,6 +383,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for report #14. 
+                                    counter = 14
                                     _process14 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -386,6 +402,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 15
                                     _reportProcess15 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -404,6 +421,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 16
                                     _reportProcess16 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -422,6 +440,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 17
                                     _reportProcess17 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -440,6 +459,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 18
                                     _reportProcess18 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -458,6 +478,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 19
                                     _process19 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -476,6 +497,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 
                                     'Let's start a new process for this report. 
+                                    counter = 20
                                     _process20 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
@@ -588,6 +610,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                             jnHandleQueueTriggerFile()
                         End If
                     Next
+                    counter = 0
 
 
                     ' Once the auto-print folder is found missing, bSearchAutoPrintFolder is set
@@ -613,10 +636,9 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                 'Determine if the print automation queue has any files to be printed out. 
                                 For Each AutoPrintFile As String In alFiles
-                                    ' Both sides are upper-cased and compared with Equals as an
-                                    ' exact string match. The asterisks and the dot in the pattern
-                                    ' are compared as literal characters, not as a wildcard.
-                                    If Not AutoPrintFile.ToUpper().Equals(UCase(APPLICATION_NAME & "*.*")) Then
+                                    ' Both sides are upper-cased, and the entry's name is matched
+                                    ' against the pattern with Like, so the asterisks are wildcards.
+                                    If Not GetFileName(AutoPrintFile).ToUpper() Like UCase(APPLICATION_NAME & "*.*") Then
                                         'Exclude the jnAutoPrint.queuetrigger file itself to be processed. 
 
                                         For Each AutoPrintTaskFile As String In Directory.GetFiles(AutoPrintFile)
@@ -657,6 +679,10 @@ Partial Public Class jnServiceReportRunnerEventServer
                     ' pause. False means no slot flag was set, and the loop ends.
                     bCommitToExit = False
 
+                    ' Refreshed once per scan as well, so slots whose reports have finished are
+                    ' freed even when no file is left in the folder.
+                    jnRefreshProcessStates()
+                    jnRefreshBatchProcessLimit()
 
                     ' These are the same sequential, untimed waits as in the dispatch loop, run
                     ' once after each scan of the folder. Each completed wait sets bCommitToExit,
@@ -762,6 +788,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                         _process20.WaitForExit()
                         bCommitToExit = True
                     End If
+                    counter = 0
 
                     ' The loop ends only after a pass in which no slot flag was set. Apart from an
                     ' exception or a stop request, the method does not return while any slot is
@@ -959,7 +986,9 @@ Partial Public Class jnServiceReportRunnerEventServer
                 If bCommitToExit Then
                     WriteToEventLog(APPLICATION_NAME, StringTable.ReadString(3947), EventLogEntryType.Information)
                     ' Continue While refers to the outer loop, so the scan restarts inside a fresh
-                    ' Try. bCommitToExit keeps its value until the next reset.
+                    ' Try. bCommitToExit is cleared first, so the same error striking again before
+                    ' any wait completes ends the method instead of restarting it once more.
+                    bCommitToExit = False
                     Continue While
                 End If
                 ' This is the error path when no completed wait was recorded. The outer loop ends

@@ -42,12 +42,14 @@ Partial Public Class jnServiceReportRunnerEventServer
             ' that has run before triggers an alert email; the other is only logged as waiting.
             If bWasProcessEverRunning(_monitoredProcess3) Then
 
-                ' Nothing here records that an alert went out, so this email repeats on every
-                ' cycle the worker stays down. The subject and body name the worker by its role,
-                ' not by C_STR_RR_PROCESS_NAME3.
+                ' The slot is freed below, so this email goes out once per stopped worker. The
+                ' subject and body name the worker by its role, not by C_STR_RR_PROCESS_NAME3.
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Database Changes (Batch Process)", C_STR_EMAIL_LOG_FAO & ":Database Changes (Batch Process) Not Running", "Database Changes Batch Process Not Running", C_STR_EMAIL_PRIORITY_ACTIONED)
 
                 xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME3 & ") Not Running : Restarting", C_INT_HEALTHCHECK_RESTARTING)
+                ' Frees the slot, so a new report can start in it and the scan loop can end.
+                myProcess_3_InUse = False
+                strProcess3 = C_STR_EMPTY
 
             Else
 
@@ -91,6 +93,8 @@ Partial Public Class jnServiceReportRunnerEventServer
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Data Analysis Process (Experimental)", C_STR_EMAIL_LOG_FAO & ":Data Analysis Process (Experimental) Not Running", "Data Analysis Process (Experimental) Not Running", C_STR_EMAIL_PRIORITY_ACTIONED)
 
                 xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME4 & ") Not Running : Restarting", C_INT_HEALTHCHECK_RESTARTING)
+                myProcess_4_InUse = False
+                strProcess4 = C_STR_EMPTY
 
             Else
 
@@ -133,6 +137,8 @@ Partial Public Class jnServiceReportRunnerEventServer
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Export Run Process", C_STR_EMAIL_LOG_FAO & ":Export Run Process Not Running", "Export Run Process Not Running", C_STR_EMAIL_PRIORITY_ACTIONED)
 
                 xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME5 & ") Not Running : Restarting", C_INT_HEALTHCHECK_RESTARTING)
+                myProcess_5_InUse = False
+                strProcess5 = C_STR_EMPTY
 
             Else
 
@@ -176,6 +182,8 @@ Partial Public Class jnServiceReportRunnerEventServer
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Pre Run Sage Database Update Script", C_STR_EMAIL_LOG_FAO & ":Pre Run Sage Database Update Script Process Not Running", "Pre Run Sage Database Update Script Process", C_STR_EMAIL_PRIORITY_ACTIONED)
 
                 xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME6 & ") Not Running : Restarting", C_INT_HEALTHCHECK_RESTARTING)
+                myProcess_6_InUse = False
+                strProcess6 = C_STR_EMPTY
 
             Else
 

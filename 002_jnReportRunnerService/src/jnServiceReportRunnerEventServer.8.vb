@@ -56,6 +56,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                 ' Close comes after every ExitCode read above, and the slot is only released after
                 ' both logs are written.
                 Call _reportProcess15.Close()
+                _reportProcess15 = Nothing
                 ' Assigning 0 to the Boolean flag sets it to False.
                 myProcess_15_InUse = 0
                 strProcess15 = ""
@@ -133,6 +134,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 ' Close must stay after the ExitCode reads above.
                 Call _reportProcess16.Close()
+                _reportProcess16 = Nothing
                 myProcess_16_InUse = 0
                 strProcess16 = ""
                 ' Frees this job's slot in the shared count.
@@ -203,6 +205,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 ' Close must stay after the ExitCode reads above.
                 Call _reportProcess17.Close()
+                _reportProcess17 = Nothing
                 myProcess_17_InUse = 0
                 strProcess17 = ""
                 ' Frees this job's slot in the shared count.
@@ -272,6 +275,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 ' Close must stay after the ExitCode reads above.
                 Call _reportProcess18.Close()
+                _reportProcess18 = Nothing
                 myProcess_18_InUse = 0
                 strProcess18 = ""
 

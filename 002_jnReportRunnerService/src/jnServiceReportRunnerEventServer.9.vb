@@ -231,7 +231,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                     Call EventLog.WriteEntry(gc_strModuleName, "jnCheckProcess_RPTEvents" + VBLF _
                                              + "Process RPTEvents Finished Successfully." + VBLF _
                                              + "Process Number: " + CStr(myProcess_RPTEvents.ExitCode), _
-                                             EventLogEntryType.Information, EventIDsInformation.intProcess19_Finished)
+                                             EventLogEntryType.Information, EventIDsInformation.intProcessRPTEvents_Finished)
                 End If
                 'log event
                 Call EventLog.WriteEntry(gc_strModuleName, "jnCheckProcess_RPTEvents: dispose process. " + VBLF _

@@ -26,9 +26,9 @@ Public Class ServiceTests
         IO.Directory.Delete(strWatch, True)
     End Sub
 
-    Private Sub StartWith(ByVal strWatchFolder As String, ByVal intMailMinutes As Integer, ByVal intFileSQLMinutes As Integer)
+    Private Sub StartWith(ByVal strWatchFolder As String, ByVal intMailMinutes As Integer, ByVal intFileSQLMinutes As Integer, Optional ByVal strRunner As String = "jnReportRunner.exe")
         IO.File.WriteAllText(strIni, "[ReportRunnerServer]" & vbLf & "BatchWatchFolder=" & strWatchFolder & vbLf &
-                             "ServiceHoursBetween=0.5" & vbLf & "MaxBatchProcesses=3" & vbLf & "ReportRunnerFileName=jnReportRunner.exe" & vbLf &
+                             "ServiceHoursBetween=0.5" & vbLf & "MaxBatchProcesses=3" & vbLf & "ReportRunnerFileName=" & strRunner & vbLf &
                              "MinutesMailCheck=" & intMailMinutes & vbLf & "MinutesFileSQLCheck=" & intFileSQLMinutes & vbLf)
         CallMember("OnStart", New Object() {New String() {}})
     End Sub
@@ -131,6 +131,21 @@ Public Class ServiceTests
         Tick()
         Assert.Equal(bStarts, Field("myProcess_FileEvents_InUse"))
         If bStarts Then WaitForRun("myProcess_FileEvents") : WaitForRun("myProcess_SQLEvents")
+    End Sub
+
+    ' A request file without an extension is dispatched here: the dispatch extension is a hidden
+    ' table value, empty in stubs/HiddenTables.vb. The failed start is released after 30 s.
+    <Fact>
+    Public Sub ARequestWhoseRunnerCannotStartFreesItsSlotAndTheCycleEnds()
+        Dim strRunner As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "removed.exe")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "jnReportRunner.exe"), strRunner, True)
+        StartWith(strWatch, 0, 0, "removed.exe")
+        IO.File.Delete(strRunner)
+        IO.File.WriteAllText(IO.Path.Combine(strWatch, "job"), "")
+        Tick()
+        Assert.False(Field("myProcess_1_InUse"))
+        Assert.Equal("", Field("strProcess1"))
+        Assert.True(DirectCast(Field("mvTimer"), Timers.Timer).Enabled)
     End Sub
 
     <Fact>
