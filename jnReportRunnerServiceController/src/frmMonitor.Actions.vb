@@ -78,7 +78,7 @@ Partial Public Class frmMonitor
 
         Try
 
-            If MsgBox("Are you sure you want to delete all files in " & vbCrLf & strDirectory & "?", CType(jnGeneral.eMsgBox.OKCancel, MsgBoxStyle), "Confirm Delete") = jnGeneral.eDialogResult.Cancel Then Exit Sub
+            If MsgBox("Are you sure you want to delete all files in " & vbCrLf & strDirectory & "?", MsgBoxStyle.OkCancel, "Confirm Delete") = MsgBoxResult.Cancel Then Exit Sub
 
             Dim strFiles() As String
             Dim i As Integer
@@ -92,7 +92,7 @@ Partial Public Class frmMonitor
             Next
 
         Catch ex As Exception
-            Dim ret As MsgBoxResult = MsgBox("Error: " & ex.Message)
+            MsgBox("Error: " & ex.Message)
             ProcessFatalError()
         End Try
     End Sub
@@ -103,7 +103,7 @@ Partial Public Class frmMonitor
             ' too.
             Call Process.Start("Services.msc")
         Catch ex As Exception
-            Dim ret As MsgBoxResult = MsgBox("Error: " & ex.Message)
+            MsgBox("Error: " & ex.Message)
             ProcessFatalError()
         End Try
     End Sub
@@ -112,7 +112,7 @@ Partial Public Class frmMonitor
         Try
             Call Process.Start("Eventvwr.msc")
         Catch ex As Exception
-            Dim ret As MsgBoxResult = MsgBox("Error: " & ex.Message)
+            MsgBox("Error: " & ex.Message)
             ProcessFatalError()
         End Try
     End Sub

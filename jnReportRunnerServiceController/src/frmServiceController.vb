@@ -42,7 +42,7 @@ Public Class frmServiceController
         End Try
     End Sub
 
-    Private Sub StopToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StopServiceToolStripMenuItem.Click
+    Private Sub StopServiceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StopServiceToolStripMenuItem.Click
         Try
             ServiceControllerEventServer.Stop()
             Dim intCounter As Integer = 0
@@ -92,7 +92,7 @@ Public Class frmServiceController
         End Try
     End Sub
 
-    Private Sub ConToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResumeToolStripMenuItem.Click
+    Private Sub ResumeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResumeToolStripMenuItem.Click
         Try
             ServiceControllerEventServer.Continue()
             Dim intCounter As Integer = 0
@@ -112,7 +112,7 @@ Public Class frmServiceController
             jnSetServerStatus()
             strSaveServiceStatus = ServiceControllerEventServer.Status.ToString
         Catch ex As Exception
-            Dim r As MsgBoxResult = MsgBox(goMsg.getMessage(6684) & ex.Message & goMsg.getMessage(6051), MsgBoxStyle.Critical)
+            MsgBox(goMsg.getMessage(6684) & ex.Message & goMsg.getMessage(6051), MsgBoxStyle.Critical)
             Application.Exit()
         End Try
     End Sub

@@ -11,15 +11,6 @@ Namespace jnGeneralLibrary46
 
     Public Module jnGeneral
 
-        ' Values of MsgBoxStyle and MsgBoxResult, which callers cast and compare them with.
-        Public Enum eMsgBox
-            OKCancel = MsgBoxStyle.OkCancel
-        End Enum
-
-        Public Enum eDialogResult
-            Cancel = MsgBoxResult.Cancel
-        End Enum
-
         Public Function JoinPath(ByVal strPath1 As String, ByVal strPath2 As String, Optional ByVal strPath3 As String = "") As String
             Return IO.Path.Combine(strPath1, strPath2, strPath3)
         End Function
