@@ -72,7 +72,7 @@ Partial Public Class frmMonitor
         If jnIsDirectoryEmpty(strProcessedDirectory) Then
             jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strCompletedQueueCaptionEmpty)
         Else
-            jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strQueueruntimessincestart + iProcessedCount.ToString)
+            jnGroupboxSetTitle(GroupBoxProcessed, My.Resources.strCompletedQueueCaption + iProcessedCount.ToString)
         End If
     End Sub
 
@@ -89,8 +89,8 @@ Partial Public Class frmMonitor
             ReDim Preserve strWorkSpoolSortList(i)
             ReDim Preserve strWorkSpoolSortDateList(i)
 
-            strWorkSpoolSortList.SetValue(strFileName, i)
-            strWorkSpoolSortDateList.SetValue(file.LastWriteTime, i)
+            strWorkSpoolSortList(i) = strFileName
+            strWorkSpoolSortDateList(i) = file.LastWriteTime
 
             i += 1
         Next

@@ -91,9 +91,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property strQueueruntimessincestart() As String
+        Friend ReadOnly Property strCompletedQueueCaption() As String
             Get
-                Return ResourceManager.GetString("strQueueruntimessincestart", resourceCulture)
+                Return ResourceManager.GetString("strCompletedQueueCaption", resourceCulture)
             End Get
         End Property
 
