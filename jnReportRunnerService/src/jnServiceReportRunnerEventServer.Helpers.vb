@@ -150,10 +150,10 @@ Partial Public Class jnServiceReportRunnerEventServer
         If myProcess_12_InUse Then CheckProcess12()
         If myProcess_13_InUse Then CheckProcess13()
         If myProcess_14_InUse Then CheckProcess14()
-        If myProcess_15_InUse Then CheckReportProcess15()
-        If myProcess_16_InUse Then CheckReportProcess16()
-        If myProcess_17_InUse Then CheckReportProcess17()
-        If myProcess_18_InUse Then CheckReportProcess18()
+        If myProcess_15_InUse Then CheckProcess15()
+        If myProcess_16_InUse Then CheckProcess16()
+        If myProcess_17_InUse Then CheckProcess17()
+        If myProcess_18_InUse Then CheckProcess18()
         If myProcess_19_InUse Then CheckProcess19()
         If myProcess_20_InUse Then CheckProcess20()
     End Sub
@@ -197,9 +197,9 @@ Partial Public Class jnServiceReportRunnerEventServer
     ''' </summary>
     Private Shared Sub OnShutdownService(ByVal service As jnServiceReportRunnerEventServer)
         With service
-            For Each oProcess As Process In {._monitoredProcess1, ._monitoredProcess2, ._monitoredProcess3, ._monitoredProcess4, ._monitoredProcess5,
-                                             ._monitoredProcess6, .Process7, .Process8, .Process9, .Process10, ._process11, ._process12, ._process13,
-                                             ._process14, ._reportProcess15, ._reportProcess16, ._reportProcess17, ._reportProcess18, ._process19,
+            For Each oProcess As Process In {._process1, ._process2, ._process3, ._process4, ._process5,
+                                             ._process6, ._process7, ._process8, ._process9, ._process10, ._process11, ._process12, ._process13,
+                                             ._process14, ._process15, ._process16, ._process17, ._process18, ._process19,
                                              ._process20, .myProcess_AutoPrintEvents, .myProcess_RPTEvents, .myProcess_MailEvents,
                                              .myProcess_FileEvents, .myProcess_SQLEvents}
                 If .xIsProcessValid(oProcess) Then

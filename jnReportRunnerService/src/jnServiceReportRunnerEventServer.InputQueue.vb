@@ -123,7 +123,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 1
-                                    _monitoredProcess1 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process1 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     ' Continue For ends both the inner loop and this file's
                                     ' handling. A dispatched file therefore skips the queue
@@ -147,7 +147,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 2
-                                    _monitoredProcess2 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process2 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
 
@@ -167,7 +167,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 3
-                                    _monitoredProcess3 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process3 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
 
@@ -187,7 +187,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 4
-                                    _monitoredProcess4 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process4 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
                                 ElseIf Not myProcess_5_InUse Then
@@ -206,7 +206,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 5
-                                    _monitoredProcess5 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process5 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
                                 ElseIf Not myProcess_6_InUse Then
@@ -225,7 +225,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 6
-                                    _monitoredProcess6 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process6 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
                                 ElseIf Not myProcess_7_InUse Then
@@ -236,7 +236,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                                     'Save the file name in a shared variable
                                     'so that we can use it to create the report.
                                     strProcess7 = strInputFileName
-                                    ' Slots 7 to 10 keep their Process in Process7 to Process10,
+                                    ' Slots 7 to 10 keep their Process in _process7 to _process10,
                                     ' not in a _monitoredProcess field. Slots 11 to 14, 19 and 20
                                     ' use _processNN, and slots 15 to 18 use _reportProcessNN. The
                                     ' wait blocks and the Catch block must use the same field for
@@ -249,7 +249,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 7
-                                    Process7 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process7 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
                                 ElseIf Not myProcess_8_InUse Then
@@ -268,7 +268,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 8
-                                    Process8 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process8 = Process.Start(strExecutablePathAndFileName, strInputFileName)
                                     Continue For
 
                                 ElseIf Not myProcess_9_InUse Then
@@ -287,7 +287,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 9
-                                    Process9 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process9 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
                                 ElseIf Not myProcess_10_InUse Then
@@ -306,7 +306,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 10
-                                    Process10 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process10 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
 
@@ -403,7 +403,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 15
-                                    _reportProcess15 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process15 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
                                 ElseIf Not myProcess_16_InUse Then
@@ -422,7 +422,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 16
-                                    _reportProcess16 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process16 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
                                 ElseIf Not myProcess_17_InUse Then
@@ -441,7 +441,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 17
-                                    _reportProcess17 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process17 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
                                 ElseIf Not myProcess_18_InUse Then
@@ -460,7 +460,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                                     'Let's start a new process for this report. 
                                     counter = 18
-                                    _reportProcess18 = Process.Start(strExecutablePathAndFileName, strInputFileName)
+                                    _process18 = Process.Start(strExecutablePathAndFileName, strInputFileName)
 
                                     Continue For
                                 ElseIf Not myProcess_19_InUse Then
@@ -521,43 +521,43 @@ Partial Public Class jnServiceReportRunnerEventServer
                                 ' stop check and the refresh calls for the same file.
                                 If myProcess_1_InUse Then
                                     counter = 1
-                                    _monitoredProcess1.WaitForExit()
+                                    _process1.WaitForExit()
                                 End If
                                 If myProcess_2_InUse Then
                                     counter = 2
-                                    _monitoredProcess2.WaitForExit()
+                                    _process2.WaitForExit()
                                 End If
                                 If myProcess_3_InUse Then
                                     counter = 3
-                                    _monitoredProcess3.WaitForExit()
+                                    _process3.WaitForExit()
                                 End If
                                 If myProcess_4_InUse Then
                                     counter = 4
-                                    _monitoredProcess4.WaitForExit()
+                                    _process4.WaitForExit()
                                 End If
                                 If myProcess_5_InUse Then
                                     counter = 5
-                                    _monitoredProcess5.WaitForExit()
+                                    _process5.WaitForExit()
                                 End If
                                 If myProcess_6_InUse Then
                                     counter = 6
-                                    _monitoredProcess6.WaitForExit()
+                                    _process6.WaitForExit()
                                 End If
                                 If myProcess_7_InUse Then
                                     counter = 7
-                                    Process7.WaitForExit()
+                                    _process7.WaitForExit()
                                 End If
                                 If myProcess_8_InUse Then
                                     counter = 8
-                                    Process8.WaitForExit()
+                                    _process8.WaitForExit()
                                 End If
                                 If myProcess_9_InUse Then
                                     counter = 9
-                                    Process9.WaitForExit()
+                                    _process9.WaitForExit()
                                 End If
                                 If myProcess_10_InUse Then
                                     counter = 10
-                                    Process10.WaitForExit()
+                                    _process10.WaitForExit()
                                 End If
                                 If myProcess_11_InUse Then
                                     counter = 11
@@ -577,19 +577,19 @@ Partial Public Class jnServiceReportRunnerEventServer
                                 End If
                                 If myProcess_15_InUse Then
                                     counter = 15
-                                    _reportProcess15.WaitForExit()
+                                    _process15.WaitForExit()
                                 End If
                                 If myProcess_16_InUse Then
                                     counter = 16
-                                    _reportProcess16.WaitForExit()
+                                    _process16.WaitForExit()
                                 End If
                                 If myProcess_17_InUse Then
                                     counter = 17
-                                    _reportProcess17.WaitForExit()
+                                    _process17.WaitForExit()
                                 End If
                                 If myProcess_18_InUse Then
                                     counter = 18
-                                    _reportProcess18.WaitForExit()
+                                    _process18.WaitForExit()
                                 End If
                                 If myProcess_19_InUse Then
                                     counter = 19
@@ -690,52 +690,52 @@ Partial Public Class jnServiceReportRunnerEventServer
                     ' here, not cleared.
                     If myProcess_1_InUse Then
                         counter = 1
-                        _monitoredProcess1.WaitForExit()
+                        _process1.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_2_InUse Then
                         counter = 2
-                        _monitoredProcess2.WaitForExit()
+                        _process2.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_3_InUse Then
                         counter = 3
-                        _monitoredProcess3.WaitForExit()
+                        _process3.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_4_InUse Then
                         counter = 4
-                        _monitoredProcess4.WaitForExit()
+                        _process4.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_5_InUse Then
                         counter = 5
-                        _monitoredProcess5.WaitForExit()
+                        _process5.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_6_InUse Then
                         counter = 6
-                        _monitoredProcess6.WaitForExit()
+                        _process6.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_7_InUse Then
                         counter = 7
-                        Process7.WaitForExit()
+                        _process7.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_8_InUse Then
                         counter = 8
-                        Process8.WaitForExit()
+                        _process8.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_9_InUse Then
                         counter = 9
-                        Process9.WaitForExit()
+                        _process9.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_10_InUse Then
                         counter = 10
-                        Process10.WaitForExit()
+                        _process10.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_11_InUse Then
@@ -760,22 +760,22 @@ Partial Public Class jnServiceReportRunnerEventServer
                     End If
                     If myProcess_15_InUse Then
                         counter = 15
-                        _reportProcess15.WaitForExit()
+                        _process15.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_16_InUse Then
                         counter = 16
-                        _reportProcess16.WaitForExit()
+                        _process16.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_17_InUse Then
                         counter = 17
-                        _reportProcess17.WaitForExit()
+                        _process17.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_18_InUse Then
                         counter = 18
-                        _reportProcess18.WaitForExit()
+                        _process18.WaitForExit()
                         bCommitToExit = True
                     End If
                     If myProcess_19_InUse Then
@@ -814,11 +814,11 @@ Partial Public Class jnServiceReportRunnerEventServer
                         ' The subject and the second argument are the same for every slot. Only
                         ' the third table string differs, one per slot number.
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), "")
-                        If _monitoredProcess1 IsNot Nothing Then
+                        If _process1 IsNot Nothing Then
                             ' Close frees this service's handle on the Process object. It does not
                             ' end the report process, which may still be running after the slot is
                             ' freed.
-                            _monitoredProcess1.Close()
+                            _process1.Close()
                         End If
                         myProcess_1_InUse = False
                         strProcess1 = ""
@@ -827,72 +827,72 @@ Partial Public Class jnServiceReportRunnerEventServer
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 2
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), "")
-                        If _monitoredProcess2 IsNot Nothing Then
-                            _monitoredProcess2.Close()
+                        If _process2 IsNot Nothing Then
+                            _process2.Close()
                         End If
                         myProcess_2_InUse = False
                         strProcess2 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 3
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3619), "")
-                        If _monitoredProcess3 IsNot Nothing Then
-                            _monitoredProcess3.Close()
+                        If _process3 IsNot Nothing Then
+                            _process3.Close()
                         End If
                         myProcess_3_InUse = False
                         strProcess3 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 4
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3636), "")
-                        If _monitoredProcess4 IsNot Nothing Then
-                            _monitoredProcess4.Close()
+                        If _process4 IsNot Nothing Then
+                            _process4.Close()
                         End If
                         myProcess_4_InUse = False
                         strProcess4 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 5
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3653), "")
-                        If _monitoredProcess5 IsNot Nothing Then
-                            _monitoredProcess5.Close()
+                        If _process5 IsNot Nothing Then
+                            _process5.Close()
                         End If
                         myProcess_5_InUse = False
                         strProcess5 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 6
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3670), "")
-                        If _monitoredProcess6 IsNot Nothing Then
-                            _monitoredProcess6.Close()
+                        If _process6 IsNot Nothing Then
+                            _process6.Close()
                         End If
                         myProcess_6_InUse = False
                         strProcess6 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 7
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3687), "")
-                        If Process7 IsNot Nothing Then
-                            Process7.Close()
+                        If _process7 IsNot Nothing Then
+                            _process7.Close()
                         End If
                         myProcess_7_InUse = False
                         strProcess7 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 8
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3704), "")
-                        If Process8 IsNot Nothing Then
-                            Process8.Close()
+                        If _process8 IsNot Nothing Then
+                            _process8.Close()
                         End If
                         myProcess_8_InUse = False
                         strProcess8 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 9
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3721), "")
-                        If Process9 IsNot Nothing Then
-                            Process9.Close()
+                        If _process9 IsNot Nothing Then
+                            _process9.Close()
                         End If
                         myProcess_9_InUse = False
                         strProcess9 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 10
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3738), "")
-                        If Process10 IsNot Nothing Then
-                            Process10.Close()
+                        If _process10 IsNot Nothing Then
+                            _process10.Close()
                         End If
                         myProcess_10_InUse = False
                         strProcess10 = ""
@@ -931,32 +931,32 @@ Partial Public Class jnServiceReportRunnerEventServer
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 15
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3833), "")
-                        If _reportProcess15 IsNot Nothing Then
-                            _reportProcess15.Close()
+                        If _process15 IsNot Nothing Then
+                            _process15.Close()
                         End If
                         myProcess_15_InUse = False
                         strProcess15 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 16
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3852), "")
-                        If _reportProcess16 IsNot Nothing Then
-                            _reportProcess16.Close()
+                        If _process16 IsNot Nothing Then
+                            _process16.Close()
                         End If
                         myProcess_16_InUse = False
                         strProcess16 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 17
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3871), "")
-                        If _reportProcess17 IsNot Nothing Then
-                            _reportProcess17.Close()
+                        If _process17 IsNot Nothing Then
+                            _process17.Close()
                         End If
                         myProcess_17_InUse = False
                         strProcess17 = ""
                         intMaxBatchProcesses = intMaxBatchProcesses + 1
                     Case 18
                         jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3890), "")
-                        If _reportProcess18 IsNot Nothing Then
-                            _reportProcess18.Close()
+                        If _process18 IsNot Nothing Then
+                            _process18.Close()
                         End If
                         myProcess_18_InUse = False
                         strProcess18 = ""

@@ -67,18 +67,18 @@ Partial Public Class jnServiceReportRunnerEventServer
     ''' </summary>
     Private Sub CheckProcess1()
         ' HasExited must be checked first, because ExitCode throws while the process is running.
-        If _monitoredProcess1.HasExited Then
-            If _monitoredProcess1.ExitCode = 0 Then
-                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4137) & _monitoredProcess1.ExitCode.ToString, CType(ConstantTable.ReadInt32(1388), EventLogEntryType))
+        If _process1.HasExited Then
+            If _process1.ExitCode = 0 Then
+                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4137) & _process1.ExitCode.ToString, CType(ConstantTable.ReadInt32(1388), EventLogEntryType))
             Else
-                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4182) & _monitoredProcess1.ExitCode.ToString, CType(ConstantTable.ReadInt32(1392), EventLogEntryType))
+                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4182) & _process1.ExitCode.ToString, CType(ConstantTable.ReadInt32(1392), EventLogEntryType))
             End If
             ' This notification goes out before Close, while the process object is still open.
             NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), "")
-            If _monitoredProcess1 IsNot Nothing Then
+            If _process1 IsNot Nothing Then
                 ' Close releases the handle, so ExitCode, Id and ProcessName can no longer be read
                 ' after it.
-                _monitoredProcess1.Close()
+                _process1.Close()
             End If
             myProcess_1_InUse = False
             strProcess1 = ""
@@ -88,8 +88,8 @@ Partial Public Class jnServiceReportRunnerEventServer
         End If
         ' Responding only checks the main window's message loop. A process with no main window
         ' always counts as responding.
-        If _monitoredProcess1.Responding Then
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), _monitoredProcess1.ProcessName & StringTable.ReadString(4245) & _monitoredProcess1.Id.ToString)
+        If _process1.Responding Then
+            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), _process1.ProcessName & StringTable.ReadString(4245) & _process1.Id.ToString)
             Return
         End If
         ' Reached only when the process is alive and not responding.
@@ -101,23 +101,23 @@ Partial Public Class jnServiceReportRunnerEventServer
     ''' entries.
     ''' </summary>
     Private Sub CheckProcess2()
-        If _monitoredProcess2.HasExited Then
-            If _monitoredProcess2.ExitCode = 0 Then
-                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4384) & _monitoredProcess2.ExitCode.ToString, CType(ConstantTable.ReadInt32(1408), EventLogEntryType))
+        If _process2.HasExited Then
+            If _process2.ExitCode = 0 Then
+                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4384) & _process2.ExitCode.ToString, CType(ConstantTable.ReadInt32(1408), EventLogEntryType))
             Else
-                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4429) & _monitoredProcess2.ExitCode.ToString, CType(ConstantTable.ReadInt32(1412), EventLogEntryType))
+                EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4429) & _process2.ExitCode.ToString, CType(ConstantTable.ReadInt32(1412), EventLogEntryType))
             End If
             NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), "")
-            If _monitoredProcess2 IsNot Nothing Then
-                _monitoredProcess2.Close()
+            If _process2 IsNot Nothing Then
+                _process2.Close()
             End If
             myProcess_2_InUse = False
             strProcess2 = ""
             intMaxBatchProcesses += ConstantTable.ReadInt32(1420)
             Return
         End If
-        If _monitoredProcess2.Responding Then
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), _monitoredProcess2.ProcessName & StringTable.ReadString(4245) & _monitoredProcess2.Id.ToString)
+        If _process2.Responding Then
+            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), _process2.ProcessName & StringTable.ReadString(4245) & _process2.Id.ToString)
             Return
         End If
         EventLog.WriteEntry(StringTable.ReadString(156), "Batch Process is running and file(s) was being processed.", EventLogEntryType.Warning)

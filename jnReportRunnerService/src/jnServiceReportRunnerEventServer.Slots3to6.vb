@@ -11,18 +11,18 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private Sub CheckProcess3()
 
         'Check Process is running
-        If xIsProcessValid(_monitoredProcess3) Then
+        If xIsProcessValid(_process3) Then
             'Check for new Notifications being cleared down :: Data Loss Prevention
-            If iNotificationsToCheck(_monitoredProcess3) = 0 Then
+            If iNotificationsToCheck(_process3) = 0 Then
                 ' The count is fetched again for this message, so the logged figure comes from a
                 ' separate call to the one tested above.
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME3 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_monitoredProcess3) & "]", C_INT_HEALTHCHECK_RESPONSE)
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME3 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_process3) & "]", C_INT_HEALTHCHECK_RESPONSE)
             Else
                 'Data Loss Prevention Warning :: Report Runner needs to kill itself off to pick up new Notifications or keep Outlook 2010 from locking up ?
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME3 & ") Running : " & iNotificationsToCheck(_monitoredProcess3) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME3 & ") Running : " & iNotificationsToCheck(_process3) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
             End If
 
-            SendEMailTest("Database Changes Process", C_STR_VALNOVAN_EMAIL_ADDRESS, C_STR_VALNOVAN_EMAIL_ADDRESS, "Database Changes Process : Running : iNotificationsToCheck Test", iNotificationsToCheck(_monitoredProcess3))
+            SendEMailTest("Database Changes Process", C_STR_VALNOVAN_EMAIL_ADDRESS, C_STR_VALNOVAN_EMAIL_ADDRESS, "Database Changes Process : Running : iNotificationsToCheck Test", iNotificationsToCheck(_process3))
 
             'Set process Threads to Running
             myProcess_3_InUse = C_BOOL_PROCESS_IN_USE
@@ -40,7 +40,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
             ' Separates a worker that has stopped from one not yet seen running. Only a worker
             ' that has run before triggers an alert email; the other is only logged as waiting.
-            If bWasProcessEverRunning(_monitoredProcess3) Then
+            If bWasProcessEverRunning(_process3) Then
 
                 ' The slot is freed below, so this email goes out once per stopped worker. The
                 ' subject and body name the worker by its role, not by C_STR_RR_PROCESS_NAME3.
@@ -68,13 +68,13 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private Sub CheckProcess4()
 
         'Check Process is running
-        If xIsProcessValid(_monitoredProcess4) Then
+        If xIsProcessValid(_process4) Then
             'Check for new Notifications being cleared down :: Data Loss Prevention
-            If iNotificationsToCheck(_monitoredProcess4) = 0 Then
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME4 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_monitoredProcess4) & "]", C_INT_HEALTHCHECK_RESPONSE)
+            If iNotificationsToCheck(_process4) = 0 Then
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME4 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_process4) & "]", C_INT_HEALTHCHECK_RESPONSE)
             Else
                 'Data Loss Prevention Warning :: Report Runner needs to kill itself off to pick up new Notifications or keep Outlook 2010 from locking up ?
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME4 & ") Running : " & iNotificationsToCheck(_monitoredProcess4) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME4 & ") Running : " & iNotificationsToCheck(_process4) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
             End If
 
             'Set process Threads to Running
@@ -88,7 +88,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
         Else
 
-            If bWasProcessEverRunning(_monitoredProcess4) Then
+            If bWasProcessEverRunning(_process4) Then
 
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Data Analysis Process (Experimental)", C_STR_EMAIL_LOG_FAO & ":Data Analysis Process (Experimental) Not Running", "Data Analysis Process (Experimental) Not Running", C_STR_EMAIL_PRIORITY_ACTIONED)
 
@@ -112,13 +112,13 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private Sub CheckProcess5()
 
         'Check Process is running
-        If xIsProcessValid(_monitoredProcess5) Then
+        If xIsProcessValid(_process5) Then
             'Check for new Notifications being cleared down :: Data Loss Prevention
-            If iNotificationsToCheck(_monitoredProcess5) = 0 Then
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME5 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_monitoredProcess5) & "]", C_INT_HEALTHCHECK_RESPONSE)
+            If iNotificationsToCheck(_process5) = 0 Then
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME5 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_process5) & "]", C_INT_HEALTHCHECK_RESPONSE)
             Else
                 'Data Loss Prevention Warning :: Report Runner needs to kill itself off to pick up new Notifications or keep Outlook 2010 from locking up ?
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME5 & ") Running : " & iNotificationsToCheck(_monitoredProcess5) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME5 & ") Running : " & iNotificationsToCheck(_process5) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
             End If
 
             'Set process Threads to Running
@@ -132,7 +132,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
         Else
 
-            If bWasProcessEverRunning(_monitoredProcess5) Then
+            If bWasProcessEverRunning(_process5) Then
 
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Export Run Process", C_STR_EMAIL_LOG_FAO & ":Export Run Process Not Running", "Export Run Process Not Running", C_STR_EMAIL_PRIORITY_ACTIONED)
 
@@ -156,13 +156,13 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private Sub CheckProcess6()
 
         'Check Process is running
-        If xIsProcessValid(_monitoredProcess6) Then
+        If xIsProcessValid(_process6) Then
             'Check for new Notifications being cleared down :: Data Loss Prevention
-            If iNotificationsToCheck(_monitoredProcess6) = 0 Then
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME6 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_monitoredProcess6) & "]", C_INT_HEALTHCHECK_RESPONSE)
+            If iNotificationsToCheck(_process6) = 0 Then
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME6 & ") Running : No New Report Runner Notifications Outstanding [" & iNotificationsToCheck(_process6) & "]", C_INT_HEALTHCHECK_RESPONSE)
             Else
                 'Data Loss Prevention Warning :: Report Runner needs to kill itself off to pick up new Notifications or keep Outlook 2010 from locking up ?
-                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME6 & ") Running : " & iNotificationsToCheck(_monitoredProcess6) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
+                xLogMessage(C_STR_LOG_INFORMATION, "Report Runner Process (" & C_STR_RR_PROCESS_NAME6 & ") Running : " & iNotificationsToCheck(_process6) & " New Report Runner Notifications Outstanding (Possible Outlook Problem)", C_INT_HEALTHCHECK_NOTIFICATION)
             End If
 
             'Set process Threads to Running
@@ -176,7 +176,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
         Else
 
-            If bWasProcessEverRunning(_monitoredProcess6) Then
+            If bWasProcessEverRunning(_process6) Then
 
                 ' The body text here omits the "Not Running" wording used in the subject.
                 SendEMail(Process.GetCurrentProcess().MachineName & ":Pre Run Sage Database Update Script", C_STR_EMAIL_LOG_FAO & ":Pre Run Sage Database Update Script Process Not Running", "Pre Run Sage Database Update Script Process", C_STR_EMAIL_PRIORITY_ACTIONED)

@@ -40,8 +40,8 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private mvTimer As New System.Timers.Timer(ConstantTable.ReadDouble(2040))
 
     ''' <summary>
-    ''' These names line up by number with the Process fields and the in-use flags, even where the
-    ''' Process field names differ, so a change to one slot must keep all three in step.
+    ''' These names line up by number with the Process fields and the in-use flags, so a change to
+    ''' one slot must keep all three in step.
     ''' </summary>
     Private strProcess1 As String
     Private strProcess2 As String
@@ -64,24 +64,24 @@ Partial Public Class jnServiceReportRunnerEventServer
     Private strProcess19 As String
     Private strProcess20 As String
 
-    Private _monitoredProcess1 As New Process
-    Private _monitoredProcess2 As New Process
-    Private _monitoredProcess3 As New Process
-    Private _monitoredProcess4 As New Process
-    Private _monitoredProcess5 As New Process
-    Private _monitoredProcess6 As New Process
-    Private Process7 As New Process
-    Private Process8 As New Process
-    Private Process9 As New Process
-    Private Process10 As New Process
+    Private _process1 As New Process
+    Private _process2 As New Process
+    Private _process3 As New Process
+    Private _process4 As New Process
+    Private _process5 As New Process
+    Private _process6 As New Process
+    Private _process7 As New Process
+    Private _process8 As New Process
+    Private _process9 As New Process
+    Private _process10 As New Process
     Private _process11 As New Process
     Private _process12 As New Process
     Private _process13 As New Process
     Private _process14 As New Process
-    Private _reportProcess15 As New Process
-    Private _reportProcess16 As New Process
-    Private _reportProcess17 As New Process
-    Private _reportProcess18 As New Process
+    Private _process15 As New Process
+    Private _process16 As New Process
+    Private _process17 As New Process
+    Private _process18 As New Process
     Private _process19 As New Process
     Private _process20 As New Process
 
