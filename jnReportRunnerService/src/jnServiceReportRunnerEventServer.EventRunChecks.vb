@@ -192,7 +192,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             ' If the rule helper is still in its slot, the back-off handles the retry and no
             ' second process is started.
             If myProcess_RPTEvents_InUse Then
-                CheckToRunRPTRules_backoff()
+                jnCheckProcess_RPTEvents()
                 Exit Sub
             End If
 

@@ -21,7 +21,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 		' Auto-print has no interval: whenever no run is in use and the service is active, every
 		' call starts a new process.
 		If myProcess_AutoPrintEvents_InUse Then
-			ProcessAllCommandsInAutoPrintEventQueue()
+			jnCheckProcess_AutoPrintEvents()
 			Exit Sub
 
 		End If
@@ -38,7 +38,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 		' The in-use check comes before the pause check, so a mail run already started keeps
 		' having its queue processed while paused.
 		If myProcess_MailEvents_InUse Then
-			ProcessAllCommandsInEventQueue()
+			jnCheckProcess_MailEvents()
 			Exit Sub
 
 		End If
@@ -66,11 +66,11 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 	Private Sub CheckToRunFileAndSQLRules()
 		If myProcess_FileEvents_InUse Then
-			ProcessAllCommandsInImportToFileEventQueue()
+			jnCheckProcess_FileEvents()
 
 		End If
 		If myProcess_SQLEvents_InUse Then
-			ProcessAllCommandsInImportToSQLEventQueue()
+			jnCheckProcess_SQLEvents()
 
 		End If
 

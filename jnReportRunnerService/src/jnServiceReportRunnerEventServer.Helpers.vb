@@ -81,55 +81,6 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 #End Region
 
-#Region " Joins: calls under the names of the methods that do the work "
-
-    Private Sub RunReportQueuesBasedReportCheck(ByVal service As jnServiceReportRunnerEventServer)
-        service.jnProcessReportRunnerEventServerInputQueue()
-    End Sub
-
-    Private Sub SendAndReceiveEmailBasedReportCheck(ByVal service As jnServiceReportRunnerEventServer)
-        service.CheckToRunMailRules()
-    End Sub
-
-    Private Sub InputFilesAndSQLBasedReportCheck(ByVal service As jnServiceReportRunnerEventServer)
-        service.CheckToRunFileAndSQLRules()
-    End Sub
-
-    ' True skips the file: it is already in a slot.
-    Private Function jnCheckIfInstanceIsAvailable(ByVal strFileName As String) As Boolean
-        Return jnIsFileAlreadyBeingProcessed(strFileName)
-    End Function
-
-    Private Sub jnHandleQueueTriggerFile()
-        CheckToRunRPTRules()
-    End Sub
-
-    Private Sub jnProcessPrintAutomationQueue()
-        CheckToRunAutoPrintRules()
-    End Sub
-
-    Private Sub ProcessAllCommandsInEventQueue()
-        jnCheckProcess_MailEvents()
-    End Sub
-
-    Private Sub ProcessAllCommandsInAutoPrintEventQueue()
-        jnCheckProcess_AutoPrintEvents()
-    End Sub
-
-    Private Sub ProcessAllCommandsInImportToFileEventQueue()
-        jnCheckProcess_FileEvents()
-    End Sub
-
-    Private Sub ProcessAllCommandsInImportToSQLEventQueue()
-        jnCheckProcess_SQLEvents()
-    End Sub
-
-    Private Sub CheckToRunRPTRules_backoff()
-        jnCheckProcess_RPTEvents()
-    End Sub
-
-#End Region
-
 #Region " Slots "
 
     ''' <summary>

@@ -90,8 +90,8 @@ Partial Public Class jnServiceReportRunnerEventServer
                                 'assign this report to a process that's
                                 'free. 
 
-                                If jnCheckIfInstanceIsAvailable(strInputFileName) Then
-                                    ' When jnCheckIfInstanceIsAvailable returns True, the file is
+                                If jnIsFileAlreadyBeingProcessed(strInputFileName) Then
+                                    ' When jnIsFileAlreadyBeingProcessed returns True, the file is
                                     ' skipped for this pass without taking a slot or changing the
                                     ' count. This code does not move or delete the file.
                                     Continue For
@@ -607,7 +607,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                         ' here. Files that match neither table string are left untouched by this
                         ' code.
                         If GetExtension(strInputFileName).ToUpper() = StringTable.ReadString(3274) Then
-                            jnHandleQueueTriggerFile()
+                            CheckToRunRPTRules()
                         End If
                     Next
                     counter = 0
@@ -663,7 +663,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                                 ' The print queue runs on the same thread as the scan, so the next
                                 ' scan waits until it returns.
                                 If bCommitToPrintAutomationQueue Then
-                                    jnProcessPrintAutomationQueue()
+                                    CheckToRunAutoPrintRules()
                                 End If
                             End If
 

@@ -118,23 +118,22 @@ Partial Public Class jnServiceReportRunnerEventServer
     End Sub
 
     ''' <summary>
-    ''' The three checks run one after another on every tick, in this order. Each receives this
-    ''' service instance.
+    ''' The three checks run one after another on every tick, in this order.
     ''' </summary>
     Private Sub mvTimer_Elapsed(ByVal pSender As Object, ByVal pArgs As System.Timers.ElapsedEventArgs)
         If bLogCheckIncrements = True Then
             EventLog.WriteEntry(MY_SERVICE_NAME, "Either (1) one interval has gone by OR (2) the OnStart method has been executed.", EventLogEntryType.Information)
         End If
 
-        RunReportQueuesBasedReportCheck(Me)
+        jnProcessReportRunnerEventServerInputQueue()
 
         'IF NO PROCESS_EVENTS_IN_USE ARE IN USE AND THE INTERVAL FOR FILE/SQL DIF IS EQUAL TO OR LESS THAT CURRENT INTERVAL KICK OFF THE FILE/SQL DIF PROCESS.
         ' ALSO SIMULTANEOUSLY KICK OFF THE REGULAR MAIL CHECK
         'CHECK FOR FILES TO PROCESS AND SQL RECORD NEW FILES INDICATING A BATCHID.
 
-        SendAndReceiveEmailBasedReportCheck(Me)
+        CheckToRunMailRules()
 
-        InputFilesAndSQLBasedReportCheck(Me)
+        CheckToRunFileAndSQLRules()
 
     End Sub
 
