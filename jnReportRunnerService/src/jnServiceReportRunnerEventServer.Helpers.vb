@@ -256,10 +256,6 @@ Partial Public Class jnServiceReportRunnerEventServer
         jnSendMail(My.Settings.jnMailFrom, My.Settings.jnMailTo, strSubject & ": " & strProcessor, strFrom & vbCrLf & strDetail, MailPriority.Normal)
     End Sub
 
-    Private Sub SendNotification(ByVal strFrom As String, ByVal strSubject As String, ByVal strProcessor As String, ByVal strDetail As String)
-        jnSendNotification(strFrom, strSubject, strProcessor, strDetail)
-    End Sub
-
     Private Sub SendEMail(ByVal strSubject As String, ByVal strHeading As String, ByVal strBody As String, ByVal strPriority As String)
         jnSendMail(My.Settings.jnMailFrom, My.Settings.jnMailTo, strSubject, strHeading & vbCrLf & strBody, CType([Enum].Parse(GetType(MailPriority), strPriority), MailPriority))
     End Sub
@@ -282,19 +278,6 @@ Partial Public Class jnServiceReportRunnerEventServer
 #End Region
 
 End Class
-
-' The notification, under the names its callers use.
-Friend Module NotificationSender
-    Friend Sub Send(ByVal strFrom As String, ByVal strSubject As String, ByVal strProcessor As String, ByVal strDetail As String)
-        jnServiceReportRunnerEventServer.jnSendNotification(strFrom, strSubject, strProcessor, strDetail)
-    End Sub
-End Module
-
-Friend Module jnEventLog
-    Friend Sub WriteEntry(ByVal strFrom As String, ByVal strSubject As String, ByVal strProcessor As String, ByVal strDetail As String)
-        jnServiceReportRunnerEventServer.jnSendNotification(strFrom, strSubject, strProcessor, strDetail)
-    End Sub
-End Module
 
 Friend Module Utilities
     ' Starts the Report Runner as a process of its own and returns it.

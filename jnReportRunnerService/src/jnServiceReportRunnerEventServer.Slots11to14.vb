@@ -17,7 +17,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Else
                 EventLogger(StringTable.ReadString(156), StringTable.ReadString(6633) & _process11.ExitCode, CType(ConstantTable.ReadInt32(1592), EventLogEntryType))
             End If
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3757), "")
@@ -39,7 +39,7 @@ Partial Public Class jnServiceReportRunnerEventServer
         ' Responding only reflects a main window's message loop. A worker without one is reported
         ' as responding.
         If _process11.Responding Then
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3757), _
@@ -62,7 +62,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Else
                 EventLogger(StringTable.ReadString(156), StringTable.ReadString(6883) & _process12.ExitCode, CType(ConstantTable.ReadInt32(1612), EventLogEntryType))
             End If
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3776), "")
@@ -75,7 +75,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Exit Sub
         End If
         If _process12.Responding Then
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3776), _
@@ -95,7 +95,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Else
                 EventLogger(StringTable.ReadString(156), StringTable.ReadString(7133) & _process13.ExitCode, CType(ConstantTable.ReadInt32(1632), EventLogEntryType))
             End If
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3795), "")
@@ -108,7 +108,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Exit Sub
         End If
         If _process13.Responding Then
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3795), _
@@ -128,7 +128,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Else
                 EventLogger(StringTable.ReadString(156), StringTable.ReadString(7383) & _process14.ExitCode, CType(ConstantTable.ReadInt32(1652), EventLogEntryType))
             End If
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3814), "")
@@ -141,7 +141,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Exit Sub
         End If
         If _process14.Responding Then
-            jnEventLog.WriteEntry(My.Computer.Name & StringTable.ReadString(618) & _
+            jnSendNotification(My.Computer.Name & StringTable.ReadString(618) & _
                                     StringTable.ReadString(777) & StringTable.ReadString(3449) & _
                                     StringTable.ReadString(683) & StringTable.ReadString(3480), _
                                   StringTable.ReadString(637), StringTable.ReadString(3814), _

@@ -74,7 +74,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                 EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4182) & _process1.ExitCode.ToString, CType(ConstantTable.ReadInt32(1392), EventLogEntryType))
             End If
             ' This notification goes out before Close, while the process object is still open.
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), "")
+            jnSendNotification(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), "")
             If _process1 IsNot Nothing Then
                 ' Close releases the handle, so ExitCode, Id and ProcessName can no longer be read
                 ' after it.
@@ -89,7 +89,7 @@ Partial Public Class jnServiceReportRunnerEventServer
         ' Responding only checks the main window's message loop. A process with no main window
         ' always counts as responding.
         If _process1.Responding Then
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), _process1.ProcessName & StringTable.ReadString(4245) & _process1.Id.ToString)
+            jnSendNotification(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3585), _process1.ProcessName & StringTable.ReadString(4245) & _process1.Id.ToString)
             Return
         End If
         ' Reached only when the process is alive and not responding.
@@ -107,7 +107,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Else
                 EventLog.WriteEntry(StringTable.ReadString(156), StringTable.ReadString(4429) & _process2.ExitCode.ToString, CType(ConstantTable.ReadInt32(1412), EventLogEntryType))
             End If
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), "")
+            jnSendNotification(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), "")
             If _process2 IsNot Nothing Then
                 _process2.Close()
             End If
@@ -117,7 +117,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             Return
         End If
         If _process2.Responding Then
-            NotificationSender.Send(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), _process2.ProcessName & StringTable.ReadString(4245) & _process2.Id.ToString)
+            jnSendNotification(InstanceHolder28.Invoke(SingletonHolder126.Invoke()) & StringTable.ReadString(618) & StringTable.ReadString(777) & StringTable.ReadString(3449) & StringTable.ReadString(683) & StringTable.ReadString(3480), StringTable.ReadString(637), StringTable.ReadString(3602), _process2.ProcessName & StringTable.ReadString(4245) & _process2.Id.ToString)
             Return
         End If
         EventLog.WriteEntry(StringTable.ReadString(156), "Batch Process is running and file(s) was being processed.", EventLogEntryType.Warning)

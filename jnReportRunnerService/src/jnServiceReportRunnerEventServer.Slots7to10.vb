@@ -19,7 +19,7 @@ Partial Public Class jnServiceReportRunnerEventServer
                 EventLog.WriteEntry("Report Run Event Runner", "Runner Command 7 exited with error " & _process7.ExitCode, EventLogEntryType.Warning)
             End If
 
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 7", "")
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 7", "")
 
             If _process7 Is Nothing = False Then
                 ' Close comes after the logging because ExitCode cannot be read once the handle is
@@ -33,7 +33,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             ' the same process would count the slot twice.
             intMaxBatchProcesses = intMaxBatchProcesses + 1
         ElseIf _process7.Responding Then
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 7", _process7.ProcessName & " Id: " & _process7.Id.ToString)
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 7", _process7.ProcessName & " Id: " & _process7.Id.ToString)
         Else
             ' Reached only when a windowed worker is still running but not responding.
             EventLog.WriteEntry("Report Run Event Runner", "Batch Event Processor 7 is an Unexpected Process state? ", EventLogEntryType.Error)
@@ -52,7 +52,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 EventLog.WriteEntry("Report Run Event Runner", "Runner Command 8 exited with error " & _process8.ExitCode, EventLogEntryType.Warning)
             End If
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 8", "")
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 8", "")
             If _process8 Is Nothing = False Then
 
                 _process8.Close()
@@ -61,7 +61,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             strProcess8 = ""
             intMaxBatchProcesses = intMaxBatchProcesses + 1
         ElseIf _process8.Responding Then
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 8", _process8.ProcessName & " Id: " & _process8.Id.ToString)
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 8", _process8.ProcessName & " Id: " & _process8.Id.ToString)
         Else
             EventLog.WriteEntry("Report Run Event Runner", "Batch Event Processor 8 is an Unexpected Process state? ", EventLogEntryType.Error)
 
@@ -77,7 +77,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 EventLog.WriteEntry("Report Run Event Runner", "Runner Command 9 exited with error " & _process9.ExitCode, EventLogEntryType.Warning)
             End If
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 9", "")
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 9", "")
             If _process9 Is Nothing = False Then
 
                 _process9.Close()
@@ -86,7 +86,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             strProcess9 = ""
             intMaxBatchProcesses = intMaxBatchProcesses + 1
         ElseIf _process9.Responding Then
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 9", _process9.ProcessName & " Id: " & _process9.Id.ToString)
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 9", _process9.ProcessName & " Id: " & _process9.Id.ToString)
         Else
             EventLog.WriteEntry("Report Run Event Runner", "Batch Event Processor 9 is an Unexpected Process state? ", EventLogEntryType.Error)
 
@@ -102,7 +102,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
                 EventLog.WriteEntry("Report Run Event Runner", "Runner Command 10 exited with error " & _process10.ExitCode, EventLogEntryType.Warning)
             End If
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 10", "")
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 10", "")
             If _process10 Is Nothing = False Then
 
                 _process10.Close()
@@ -111,7 +111,7 @@ Partial Public Class jnServiceReportRunnerEventServer
             strProcess10 = ""
             intMaxBatchProcesses = intMaxBatchProcesses + 1
         ElseIf _process10.Responding Then
-            SendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 10", _process10.ProcessName & " Id: " & _process10.Id.ToString)
+            jnSendNotification(My.Computer.Name & "  Report Run Event Runner", "Batch Event Processor status", "Batch Event Processor 10", _process10.ProcessName & " Id: " & _process10.Id.ToString)
         Else
             EventLog.WriteEntry("Report Run Event Runner", "Batch Event Processor 10 is an Unexpected Process state? ", EventLogEntryType.Error)
 
