@@ -5,7 +5,7 @@ Partial Public Class jnServiceReportRunnerEventServer
 
 #Region " Names, settings keys and messages "
 
-    ' One event-log source, under the names the pieces use for it.
+    ' One event-log source, under the names its callers use.
     Friend Const MY_SERVICE_NAME As String = strEventLogSource
     Friend Const EN_SERVICE_NAME_EVENT_LOG_TEXT As String = strEventLogSource
     Friend Const APPLICATION_NAME As String = strEventLogSource
